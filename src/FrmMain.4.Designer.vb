@@ -1,0 +1,55 @@
+Partial Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BtnRtfCopy As Button
+    Friend WithEvents BtnRtfBold As Button
+    Friend WithEvents BtnRtfRight As Button
+    Friend WithEvents BtnRtfBackcolor As Button
+    Friend WithEvents BtnRtfTextColor As Button
+    Friend WithEvents BtnRtfCut As Button
+    Friend WithEvents BtnRtfPaste As Button
+    Friend WithEvents BtnRtfSizeMinus As Button
+    Friend WithEvents RtfInstructions As RichTextBox
+    Friend WithEvents BtnRtfImport As Button
+    Friend WithEvents BtnRtfSaveAs As Button
+    Friend WithEvents PopPanels As ContextMenuStrip
+    Friend WithEvents popPanelHide As ToolStripMenuItem
+    Friend WithEvents TreLesson As TreeView
+    Friend WithEvents PnlRoot As Panel
+    Friend WithEvents PnlActivities As Panel
+    Friend WithEvents PanExercise As Panel
+    Friend WithEvents LstImages As ImageList
+    Friend WithEvents BtnRootValid As Button
+    Friend WithEvents BtnRootHTML As Button
+    Friend WithEvents TxtRootNotes As TextBox
+    Friend WithEvents TxtRootDescription As TextBox
+    Friend WithEvents TxtRootName As TextBox
+    Friend WithEvents LblRootNotes As Label
+    Friend WithEvents LblRootDescription As Label
+    Friend WithEvents LblRootName As Label
+    Friend WithEvents PopRoot As ContextMenuStrip
+    Friend WithEvents PopExercise As ContextMenuStrip
+    Friend WithEvents PopActivity As ContextMenuStrip
+    Friend WithEvents PopRootExerciseAdd As ToolStripMenuItem
+    Friend WithEvents PopActivityDelete As ToolStripMenuItem
+    Friend WithEvents PopExAddDescription As ToolStripMenuItem
+    Friend WithEvents PopExAddTextArea As ToolStripMenuItem
+    Friend WithEvents PopExAddGapfill As ToolStripMenuItem
+    Friend WithEvents PopExAddQuestion As ToolStripMenuItem
+    Friend WithEvents PopExAddMatches As ToolStripMenuItem
+    Friend WithEvents PopExAddChoices As ToolStripMenuItem
+    Friend WithEvents PopExDuplicate As ToolStripMenuItem
+    Friend WithEvents PopExDelete As ToolStripMenuItem
+    Friend WithEvents CmbTTS As ComboBox
+    Friend WithEvents CmbCultures As ComboBox
+    Friend WithEvents PicFlag As PictureBox
+    Friend WithEvents LblAgeTTS As Label
+    Friend WithEvents LblCultureTTS As Label
+    Friend WithEvents LblGenderTTS As Label
+    Friend WithEvents LblTTSFast As Label
+    Friend WithEvents LblTTSNormal As Label
+    Friend WithEvents LblTTSSlow As Label
+    Friend WithEvents TrkTTS As TrackBar
+    Friend WithEvents PicGender As PictureBox
+    Friend WithEvents PicMale As PictureBox
+End Class
