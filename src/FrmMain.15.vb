@@ -22,6 +22,19 @@ Partial Public Class FrmMain
         Video
     End Enum
 
+    ''' <summary>
+    ''' The panel buttons' designer Tags, by the colour of their panel.
+    ''' </summary>
+    Enum VisiblePanel
+        white = 1
+        yellow = 2
+        orange = 3
+        red = 4
+        grey = 5
+        green = 6
+        lightgrey = 7
+    End Enum
+
     Enum VisibleTag
         None
         Bookmarks
@@ -42,8 +55,6 @@ Partial Public Class FrmMain
             Public Right As Integer
             Public Bottom As Integer
         End Structure
-
-        Private Const TCM_ADJUSTRECT As Integer = &H1328
 
         Protected Overrides Sub WndProc(ByRef m As Message)
             ' The rectangle is enlarged before MyBase.WndProc runs, so default tab handling sees
