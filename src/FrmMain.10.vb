@@ -95,7 +95,7 @@ Partial Public Class FrmMain
                 Try
                     tMediaDuration = GetAudioDuration(sMediaFile)
 
-                    LblDebug.Text = tMediaDuration.ToString
+                    LblMediaDuration.Text = tMediaDuration.ToString(csTime)
                 Catch ex As Exception
                     MsgBox(Localize("errDuration", "Impossible to get the media duration..."), MsgBoxStyle.Exclamation, Localize("extNotSupportedTitle", "Error"))
                     Exit Sub
@@ -134,8 +134,7 @@ Partial Public Class FrmMain
                 BtnVideoPlay.Visible = True
                 BtnVideoStop.Visible = True
 
-                ' Extra time applies only to audio, and this branch leaves iFullSecondsToDisplay
-                ' unchanged.
+                ' Extra time applies only to audio: the timeline spans the video alone.
                 ChkExtraTime.Visible = False
 
                 Try
@@ -158,6 +157,7 @@ Partial Public Class FrmMain
                     ' The duration is rounded to whole seconds here and rebuilt from them below,
                     ' so 83 456 ms becomes 00:01:23 and 83 600 ms becomes 00:01:24.
                     iMainSecondsToDisplay = lTemp / 1000
+                    iFullSecondsToDisplay = iMainSecondsToDisplay
                 Catch ex As Exception
                     MsgBox(Localize("errDuration", "Impossible to get the media duration..."), MsgBoxStyle.Exclamation, Localize("extNotSupportedTitle", "Error"))
                     Exit Sub
@@ -171,6 +171,7 @@ Partial Public Class FrmMain
                 PicCursor.Location = New Point(40 - PicCursor.Width / 2, ciCursorYPos)
                 PicCursor.Visible = True
 
+                PnlVideo.Height = ciPanelLge
                 PnlVideo.Visible = True
                 ' The window only grows, to at least 520 pixels plus the menu height, so that the
                 ' video panel fits.
@@ -181,6 +182,11 @@ Partial Public Class FrmMain
                 Exit Select
         End Select
 
+        ' Bookmarks, subtitles and images sit on the master track's timeline: their menus open
+        ' once a track is loaded.
+        MnuContentBookmarks.Enabled = True
+        MnuContentImages.Enabled = True
+        MnuContentSubtitles.Enabled = True
     End Sub
 
     ''' <summary>

@@ -161,7 +161,7 @@ Partial Public Class FrmMain
                     ' sRentelioFolder\Unit1.bak.
                     Dim bak As String = Path.Combine(sRentelioFolder, Path.GetFileNameWithoutExtension(newtarget) + ".bak")
                     If My.Computer.FileSystem.FileExists(bak) Then
-                        My.Computer.FileSystem.DeleteFile(bak, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                        FileIO.FileSystem.DeleteFile(bak, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     End If
                     ' File.Move fails when the destination exists, which is why an older .bak is
                     ' removed first. The existing package has to move away because

@@ -30,7 +30,7 @@ Partial Public Class FrmMain
                             Dim oSub As XTabSubtitle = CType(oItem, XTabSubtitle)
                             ' The block number is the control's Tag, set to the tab number when
                             ' the tab was created.
-                            Dim sLine As String = oSub.Tag.ToString & vbCrLf & ConvertTimeSpanToSRT(oSub.TimeShow, oSub.TimeHide) & oSub.TxtSubtitle.Text
+                            Dim sLine As String = oSub.Tag.ToString & vbCrLf & ConvertTimeSpanToSRT(oSub.TimeShow, oSub.TimeHide) & oSub.TxtSubtitle.Text & vbCrLf
                             swFile.WriteLine(sLine)
                         End If
                     Next

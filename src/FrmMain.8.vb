@@ -454,7 +454,7 @@ Partial Public Class FrmMain
 
             ' An older backup goes to the Recycle Bin rather than being deleted outright.
             If File.Exists(sBackupFile) Then
-                My.Computer.FileSystem.DeleteFile(sBackupFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                FileIO.FileSystem.DeleteFile(sBackupFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
             End If
 
             ' The original is moved, not copied, so until the caller writes the new file nothing

@@ -2678,7 +2678,7 @@ Partial Class FrmMain
         Me.BtnPanelTTS.Size = New System.Drawing.Size(115, 30)
         Me.BtnPanelTTS.TabIndex = ciPixPerSec
         Me.BtnPanelTTS.TabStop = False
-        Me.BtnPanelTTS.Tag = ""
+        Me.BtnPanelTTS.Tag = "5"
         Me.BtnPanelTTS.Text = "TTS"
         Me.BtnPanelTTS.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.BtnPanelTTS.UseVisualStyleBackColor = False
@@ -2874,7 +2874,7 @@ Partial Class FrmMain
         Me.BtnVideoStop.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.BtnVideoStop.Image = CType(resources.GetObject("BtnVideoStop.Image"), System.Drawing.Image)
         Me.BtnVideoStop.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.BtnVideoStop.Location = New System.Drawing.Point(2, 289)
+        Me.BtnVideoStop.Location = New System.Drawing.Point(2, 115)
         Me.BtnVideoStop.Name = "BtnVideoStop"
         Me.BtnVideoStop.Size = New System.Drawing.Size(115, 30)
         Me.BtnVideoStop.TabIndex = 17
@@ -2889,7 +2889,7 @@ Partial Class FrmMain
         Me.BtnVideoPlay.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.BtnVideoPlay.Image = CType(resources.GetObject("BtnVideoPlay.Image"), System.Drawing.Image)
         Me.BtnVideoPlay.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.BtnVideoPlay.Location = New System.Drawing.Point(2, 254)
+        Me.BtnVideoPlay.Location = New System.Drawing.Point(2, 80)
         Me.BtnVideoPlay.Name = "BtnVideoPlay"
         Me.BtnVideoPlay.Size = New System.Drawing.Size(115, 30)
         Me.BtnVideoPlay.TabIndex = 16
