@@ -1,0 +1,124 @@
+Imports System.Threading
+Imports LibVLCSharp.Shared
+Imports NAudio.Wave
+
+''' <summary>Jobs 9 and 10: the audio and the video master track, opened from the Content menu.</summary>
+Public Class MediaTests
+
+    ''' <summary>Opens a master track through its menu and the file dialog, in a new project.</summary>
+    Public Shared Sub OpenTrack(f As FrmMain, mnuTrack As ToolStripMenuItem, sFile As String)
+        f.MnuFileNew.PerformClick()
+        Ui.Answer(sFile)
+        mnuTrack.PerformClick()
+    End Sub
+
+    ''' <summary>Pixels of the timeline's waveform band (y 80 to 140) that are not the background.</summary>
+    Private Shared Function WavePixels(f As FrmMain, xFrom As Integer, xTo As Integer) As Integer
+        Dim bmp As Bitmap = Ui.Field(f, "bmp")
+        Dim iCount As Integer = 0
+        For x As Integer = xFrom To xTo
+            For y As Integer = 80 To 139
+                If bmp.GetPixel(x, y).ToArgb() = f.cForeColour.ToArgb() Then iCount += 1
+            Next
+        Next
+        Return iCount
+    End Function
+
+    <Fact>
+    Public Sub AWavOpensAndZoomsAndSeeksAndPlays()
+        Dim sWav As String = TestMedia.Wav("tone.wav", 6)
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                OpenTrack(f, f.MnuContentFileAudio, sWav)
+                Assert.Equal("00:06.000", f.LblMediaDuration.Text)
+                ' At zoom 1 the tone (0 to 3 s) lies at x 40 to 70 of the timeline, the silence after it.
+                Assert.True(WavePixels(f, 42, 68) > 500)
+                Assert.True(WavePixels(f, 72, 98) < 60)
+                Dim iWidth As Integer = f.PicGraphe.Width
+                f.TrkZoom.Value = 1
+                Assert.Equal(iWidth + 60, f.PicGraphe.Width)
+                f.TrkZoom.Value = -2
+                Assert.Equal(iWidth - 45, f.PicGraphe.Width)
+                f.TrkZoom.Value = 0
+                Ui.Invoke(f, "PicGraphe_Click", f.PicGraphe, New MouseEventArgs(MouseButtons.Left, 1, 40 + 25, 100, 0))
+                Assert.Equal("00:02.500", f.LblMediaPosition.Text)
+                f.ChkExtraTime.Checked = True
+                f.NumExtraTime.Value = 4
+                Assert.Equal("00:10.000", f.LblMediaDuration.Text)
+                Assert.Equal(iWidth + 40, f.PicGraphe.Width)
+                f.BtnAudioPlay.PerformClick()
+            End Sub)
+        Thread.Sleep(1500)
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                Assert.Equal(PlaybackState.Playing, f.auWaveOut.PlaybackState)
+                Assert.True(f.auReader.CurrentTime > TimeSpan.FromSeconds(3.3))
+                Assert.NotEqual("00:02.500", f.LblMediaPosition.Text)
+                f.BtnAudioPlay.PerformClick()
+                Assert.Equal(PlaybackState.Paused, f.auWaveOut.PlaybackState)
+                f.BtnAudioStop.PerformClick()
+                Assert.Equal("00:00.000", f.LblMediaPosition.Text)
+                Assert.Equal(TimeSpan.Zero, f.auReader.CurrentTime)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnMp3OpensDrawsAndPlays()
+        Dim sMp3 As String = TestMedia.Mp3("tone.mp3", 4)
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                OpenTrack(f, f.MnuContentFileAudio, sMp3)
+                Assert.StartsWith("00:04.0", f.LblMediaDuration.Text)
+                Assert.True(WavePixels(f, 42, 78) > 100)
+                f.BtnAudioPlay.PerformClick()
+            End Sub)
+        Thread.Sleep(1200)
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                Assert.True(f.auReader.CurrentTime > TimeSpan.FromSeconds(0.6))
+                f.BtnAudioStop.PerformClick()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AWmaTrackGivesItsMessage()
+        Dim sWma As String = Path.Combine(TestMedia.Folder, "voice.wma")
+        File.Copy(TestMedia.Wav("voice.wav", 1), sWma, True)
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                Ui.ClearAnswers()
+                OpenTrack(f, f.MnuContentFileAudio, sWma)
+                Assert.Contains("Impossible to get the media duration...", Ui.Messages)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnMp4OpensAndPlaysInTheVideoPanel()
+        Dim sMp4 As String = TestMedia.Mp4("clip.mp4", 3)
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                OpenTrack(f, f.MnuContentFileVideo, sMp4)
+                Assert.Equal("00:03.000", f.LblMediaDuration.Text)
+                Assert.True(f.PnlVideo.Visible)
+                f.BtnVideoPlay.PerformClick()
+            End Sub)
+        Thread.Sleep(1500)
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                Assert.Equal(VLCState.Playing, f.mPlayer.State)
+                Assert.NotEqual("00:00.000", f.LblMediaPosition.Text)
+                f.BtnVideoPlay.PerformClick()
+                Thread.Sleep(300)
+                Assert.Equal(VLCState.Paused, f.mPlayer.State)
+                f.BtnVideoStop.PerformClick()
+                Assert.Equal("00:00.000", f.LblMediaPosition.Text)
+            End Sub)
+    End Sub
+End Class
