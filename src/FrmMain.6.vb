@@ -519,6 +519,9 @@ Partial Public Class FrmMain
         ' Inserting at TabCount - 1 keeps the add tab last. Tab labels then match 1-based
         ' positions, which ImagesClicked relies on.
         TabImages.TabPages.Insert(TabImages.TabCount - 1, Tb)
+        ' Mono goes on showing the "+ Add" page when a page is inserted before it while it is
+        ' selected: selecting it again first makes the new page's selection take.
+        TabImages.SelectedTab = PagImageAdd
         TabImages.SelectedTab = Tb
 
         Return Tm

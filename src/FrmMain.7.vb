@@ -284,6 +284,7 @@ Partial Public Class FrmMain
         btn.BringToFront()
         'insert tab and focus
         TabSubtitles.TabPages.Insert(TabSubtitles.TabCount - 1, xSubtitleTab)
+        TabSubtitles.SelectedTab = PagStubitleAdd
         ' The new page becomes SelectedTab, which the text and time change handlers use to find
         ' its icon and text box.
         TabSubtitles.SelectedTab = xSubtitleTab
@@ -528,6 +529,7 @@ Partial Public Class FrmMain
         btn.BringToFront()
         'insert tab and focus
         TabBookmarks.TabPages.Insert(TabBookmarks.TabCount - 1, xBookmarkTab)
+        TabBookmarks.SelectedTab = PagBookmarkAdd
         TabBookmarks.SelectedTab = xBookmarkTab
         Return newTab
     End Function

@@ -111,7 +111,7 @@ Public Class XTabImage
             .CheckFileExists = True
             .CheckPathExists = True
             .InitialDirectory = My.Computer.FileSystem.CombinePath(FrmMain.sMyRentelioFolder, "images")
-            .Filter = FrmMain.Localize("dlgImages", "Images")
+            .Filter = FrmMain.Localize("dlgImages", "Image files (*.bmp,*.png,*.jpg)|*.bmp;*.png;*.jpg|All files (*.*)|*.*")
             .FilterIndex = 1
             If .ShowDialog() = DialogResult.OK Then
                 sImage = .FileName

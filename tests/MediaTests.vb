@@ -91,7 +91,6 @@ Public Class MediaTests
         Ui.Run(
             Sub()
                 Dim f As FrmMain = Ui.Main
-                Ui.ClearAnswers()
                 OpenTrack(f, f.MnuContentFileAudio, sWma)
                 Assert.Contains("Impossible to get the media duration...", Ui.Messages)
             End Sub)

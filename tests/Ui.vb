@@ -39,6 +39,7 @@ Public NotInheritable Class Ui
         SyncLock Messages
             EnsureStarted()
         End SyncLock
+        ClearAnswers()
         Dim edi As ExceptionDispatchInfo = Nothing
         ctlMarshal.Invoke(New MethodInvoker(
             Sub()
@@ -75,7 +76,7 @@ Public NotInheritable Class Ui
         End SyncLock
     End Sub
 
-    Public Shared Sub ClearAnswers()
+    Private Shared Sub ClearAnswers()
         SyncLock qAnswers
             qAnswers.Clear()
         End SyncLock
@@ -93,12 +94,13 @@ Public NotInheritable Class Ui
         SyncLock qAnswers
             If qAnswers.Count > 0 Then aAnswer = qAnswers.Dequeue()
         End SyncLock
-        If aAnswer Is Nothing Then
-            Messages.Add("unanswered: " & sText)
-            fDialog.DialogResult = DialogResult.Cancel
-        Else
+        Try
+            If aAnswer Is Nothing Then Throw New InvalidOperationException("unanswered")
             aAnswer(fDialog)
-        End If
+        Catch ex As Exception
+            Messages.Add(ex.Message & ": " & sText)
+            fDialog.DialogResult = DialogResult.Cancel
+        End Try
     End Sub
 
     ''' <summary>A message box's text, else the dialog's title.</summary>
@@ -130,10 +132,24 @@ Public NotInheritable Class Ui
         Return lControls
     End Function
 
+    ''' <summary>A mouse click at (x, y) of a control: its Click and MouseClick events.</summary>
+    Public Shared Sub Click(ctl As Control, x As Integer, y As Integer)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+        Invoke(ctl, "OnClick", e)
+        Invoke(ctl, "OnMouseClick", e)
+    End Sub
+
+    ''' <summary>A click on a tab control's last page header, its "+ Add" page.</summary>
+    Public Shared Sub ClickLastTab(tc As TabControl)
+        Dim r As Rectangle = tc.GetTabRect(tc.TabCount - 1)
+        Click(tc, r.X + r.Width \ 2, r.Y + r.Height \ 2)
+    End Sub
+
     ''' <summary>Calls a member of the form that is not public, as the program's own code does.</summary>
     Public Shared Function Invoke(target As Object, sName As String, ParamArray args As Object()) As Object
         Dim mi As MethodInfo = target.GetType().GetMethods(BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).
-            First(Function(m) m.Name = sName AndAlso m.GetParameters().Length = args.Length)
+            First(Function(m) m.Name = sName AndAlso m.GetParameters().Length = args.Length AndAlso
+                m.GetParameters().Zip(args, Function(p, a) a Is Nothing OrElse p.ParameterType.IsInstanceOfType(a)).All(Function(b) b))
         Return mi.Invoke(target, args)
     End Function
 
