@@ -5,4 +5,4 @@ set -eo pipefail
 cd "$(dirname "$0")"
 dotnet build StudyRENTELIOEditor.Tests.vbproj -nologo -v quiet
 cd bin/Debug/net48
-HOME=$(mktemp -d) MONO_IOMAP=all timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe StudyRENTELIOEditor.Tests.dll -parallel none "$@"
+HOME=$(mktemp -d) FONTCONFIG_FILE=$PWD/fonts.conf MONO_IOMAP=all timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe StudyRENTELIOEditor.Tests.dll -parallel none "$@"
