@@ -620,7 +620,8 @@ Partial Public Class FrmMain
             .created_at = String.Format(Now(), csTime),
             .updated_at = String.Format(Now(), csTime),
             .endbookmark = "0",
-            .disablesubtitles = "0"
+            .disablesubtitles = "0",
+            .sets = New List(Of mffset)
         }
 
         Dim exer As New List(Of exercise)

@@ -21,8 +21,7 @@ Partial Public Class FrmMain
             .order = lid,
             .exercise_id = iCurrentEx
             }
-        ' Menu tags 1 to 6 follow the tab order. Cases 4 to 6 create no item list, so questions,
-        ' matches and choices stay Nothing.
+        ' Menu tags 1 to 6 follow the tab order. Cases 4 to 6 start with an empty item list.
         Select Case sender.tag
             Case 1
                 Dim ladescription As New description With {
@@ -53,10 +52,13 @@ Partial Public Class FrmMain
                 laset.gapfill = lagapfill
             Case 4
                 laset.type = "questions"
+                laset.questions = New List(Of question)
             Case 5
                 laset.type = "matches"
+                laset.matches = New List(Of match)
             Case 6
                 laset.type = "choices"
+                laset.choices = New List(Of choice)
 
         End Select
         lasets.Add(laset)
@@ -141,7 +143,7 @@ Partial Public Class FrmMain
         exercises.RemoveAt(exNo)
         roLesson.exercises = exercises
 
-        TreLesson.Nodes.Remove(tnCurrentNode)
+        tnCurrentNode.Remove()
 
         ' This is read after the node is removed from the tree.
         Dim selectNode As TreeNode = tnCurrentNode.Parent
@@ -341,7 +343,7 @@ Partial Public Class FrmMain
         ' The parent is read before the node leaves the tree, because a detached node has no
         ' Parent.
         Dim selectNode As TreeNode = tnCurrentNode.Parent
-        TreLesson.Nodes.Remove(tnCurrentNode)
+        tnCurrentNode.Remove()
 
         TreLesson.SelectedNode = selectNode
 

@@ -434,8 +434,8 @@ Partial Public Class FrmMain
     BtnRootValid.BackColor = cGrayLight
 
     ' The project file name follows the lesson name only while the project still has the default
-    ' name. Once renamed, the short name includes ".smp".
-    If sProjectShortName = Path.GetFileNameWithoutExtension(Localize("DefaultSMP", "New Project.smp")) Then
+    ' name.
+    If sProjectShortName = Localize("DefaultSMP", "New Project.smp") Then
       sProjectShortName = roLesson.name & ".smp"
       sProjectFullName = Path.Combine(sMyRentelioFolder, sProjectShortName)
       Me.Text = "Study RENTELIO Editor - " & roLesson.name

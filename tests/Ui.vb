@@ -63,6 +63,10 @@ Public NotInheritable Class Ui
 
     ''' <summary>Queues answers for the next dialogs: a button's text ("OK", "Yes"), a text to type
     ''' (a path for a file dialog, a value for an input box), or an action on the dialog itself.</summary>
+    Public Shared Sub Answer(aDialog As Action(Of Form))
+        Answer(New Object() {aDialog})
+    End Sub
+
     Public Shared Sub Answer(ParamArray answers As Object())
         SyncLock qAnswers
             For Each oAnswer In answers
@@ -94,13 +98,18 @@ Public NotInheritable Class Ui
         SyncLock qAnswers
             If qAnswers.Count > 0 Then aAnswer = qAnswers.Dequeue()
         End SyncLock
-        Try
-            If aAnswer Is Nothing Then Throw New InvalidOperationException("unanswered")
-            aAnswer(fDialog)
-        Catch ex As Exception
-            Messages.Add(ex.Message & ": " & sText)
-            fDialog.DialogResult = DialogResult.Cancel
-        End Try
+        ' The answer runs from the message queue, not in this tick: a dialog it opens is answered by
+        ' the next ticks.
+        ctlMarshal.BeginInvoke(New MethodInvoker(
+            Sub()
+                Try
+                    If aAnswer Is Nothing Then Throw New InvalidOperationException("unanswered")
+                    aAnswer(fDialog)
+                Catch ex As Exception
+                    Messages.Add(ex.ToString() & ": " & sText)
+                    fDialog.DialogResult = DialogResult.Cancel
+                End Try
+            End Sub))
     End Sub
 
     ''' <summary>A message box's text, else the dialog's title.</summary>
@@ -139,6 +148,11 @@ Public NotInheritable Class Ui
         Invoke(ctl, "OnMouseClick", e)
     End Sub
 
+    ''' <summary>A request for a control's context menu, as the menu key or a right click makes it.</summary>
+    Public Shared Sub RightClick(ctl As Control)
+        Invoke(ctl, "WndProc", Message.Create(ctl.Handle, &H7B, ctl.Handle, New IntPtr(-1)))
+    End Sub
+
     ''' <summary>A click on a tab control's last page header, its "+ Add" page.</summary>
     Public Shared Sub ClickLastTab(tc As TabControl)
         Dim r As Rectangle = tc.GetTabRect(tc.TabCount - 1)
@@ -149,7 +163,7 @@ Public NotInheritable Class Ui
     Public Shared Function Invoke(target As Object, sName As String, ParamArray args As Object()) As Object
         Dim mi As MethodInfo = target.GetType().GetMethods(BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).
             First(Function(m) m.Name = sName AndAlso m.GetParameters().Length = args.Length AndAlso
-                m.GetParameters().Zip(args, Function(p, a) a Is Nothing OrElse p.ParameterType.IsInstanceOfType(a)).All(Function(b) b))
+                m.GetParameters().Zip(args, Function(p, a) a Is Nothing OrElse If(p.ParameterType.IsByRef, p.ParameterType.GetElementType(), p.ParameterType).IsInstanceOfType(a)).All(Function(b) b))
         Return mi.Invoke(target, args)
     End Function
 
