@@ -13,6 +13,7 @@ Public NotInheritable Class Ui
     Private Shared ctlMarshal As Control
     Private Shared ReadOnly qAnswers As New Queue(Of Action(Of Form))
     Private Shared ReadOnly lSeen As New List(Of Form)
+    Private Shared ReadOnly dFirstSeen As New Dictionary(Of Form, Date)
     ''' <summary>The text of every message box shown, and a note for each dialog nothing answered.</summary>
     Public Shared ReadOnly Messages As New List(Of String)
 
@@ -90,6 +91,11 @@ Public NotInheritable Class Ui
     Private Shared Sub AnswerDialogs(sender As Object, e As EventArgs)
         Dim fDialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not lSeen.Contains(f))
         If fDialog Is Nothing Then Exit Sub
+        ' A dialog is answered once it has stood for a moment, as a user's would be: Mono's file
+        ' dialog deadlocks when it closes while its thumbnail thread is still at work.
+        If Not dFirstSeen.ContainsKey(fDialog) Then dFirstSeen(fDialog) = Date.Now
+        If Date.Now - dFirstSeen(fDialog) < TimeSpan.FromSeconds(0.8) Then Exit Sub
+        dFirstSeen.Remove(fDialog)
         lSeen.Add(fDialog)
         AddHandler fDialog.FormClosed, Sub() lSeen.Remove(fDialog)
         Dim sText As String = DialogText(fDialog)
