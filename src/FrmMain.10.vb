@@ -447,8 +447,8 @@ Partial Public Class FrmMain
                 ' specific to imscp files - group images,...
                 If My.Computer.FileSystem.DirectoryExists(Path.Combine(sTargetDir, "images")) Then
                     For Each sImage As String In Directory.GetFiles(Path.Combine(sTargetDir, "images"))
-                        Dim sTarget = Path.Combine(Path.Combine(sMyRentelioFolder, Localize("mnuContentImages", "Images")), Path.GetFileName(sImage))
-                        ' An image that already exists in the Images folder is kept, so the
+                        Dim sTarget = Path.Combine(Path.Combine(sMyRentelioFolder, "images"), Path.GetFileName(sImage))
+                        ' An image that already exists in the images folder is kept, so the
                         ' overwrite flag never applies.
                         If Not My.Computer.FileSystem.FileExists(sTarget) Then My.Computer.FileSystem.CopyFile(sImage, sTarget, True)
                     Next

@@ -359,8 +359,8 @@ Partial Public Class FrmMain
             If sDocumentFilename <> "" AndAlso File.Exists(sDocumentFilename) Then zipProject.CreateEntryFromFile(sDocumentFilename, "track/" & Path.GetFileName(sDocumentFilename))
             Dim lPictures As List(Of String) = aImage.Select(Function(x) x.filename).ToList()
             If sExercise IsNot Nothing Then lPictures.AddRange(aIncludedImages.Take(iImagesToInclude).Select(Function(sImage) Path.Combine(Path.Combine(sMyRentelioFolder, "images"), Path.GetFileName(sImage))))
-            For Each sPicture As String In lPictures
-                If File.Exists(sPicture) AndAlso zipProject.GetEntry("images/" & Path.GetFileName(sPicture)) Is Nothing Then zipProject.CreateEntryFromFile(sPicture, "images/" & Path.GetFileName(sPicture))
+            For Each sPicture As String In lPictures.Where(Function(s) File.Exists(s)).GroupBy(Function(s) Path.GetFileName(s)).Select(Function(g) g.First())
+                zipProject.CreateEntryFromFile(sPicture, "images/" & Path.GetFileName(sPicture))
             Next
             If sExercise IsNot Nothing Then WriteZipEntry(zipProject, "documents/json.exercise", sExercise)
             WriteZipEntry(zipProject, "documents/json.content", JsonConvert.SerializeObject(oContent))

@@ -220,8 +220,8 @@ Partial Public Class FrmMain
         Me.PnlImages.Visible = True
         ' iPos is the zero-based array index, so the tab label is iPos + 1.
         MyTabImage = ImagesCreateTab(iPos + 1, aImage(iPos).timeshow, aImage(iPos).timehide, aImage(iPos).filename)
-        sPath = Path.Combine(sMyRentelioFolder, Localize("mnuContentImages", "Images"))
-        ' The path is rebuilt from the Images folder plus the bare file name. Any folder stored
+        sPath = Path.Combine(sMyRentelioFolder, "images")
+        ' The path is rebuilt from the images folder plus the bare file name. Any folder stored
         ' with the entry is dropped.
         MyTabImage.FullName = Path.Combine(sPath, Path.GetFileName(aImage(iPos).filename))
         If bDebugMode = True Then LblDebug.Text = MyTabImage.FullName

@@ -30,7 +30,7 @@ Partial Public Class FrmMain
         If Not My.Computer.FileSystem.DirectoryExists(sMyRentelioFolder) Then
             My.Computer.FileSystem.CreateDirectory(sMyRentelioFolder)
         End If
-        Dim sPath = System.IO.Path.Combine(sMyRentelioFolder, Localize("mnuContentImages", "Images"))
+        Dim sPath = System.IO.Path.Combine(sMyRentelioFolder, "images")
         If Not My.Computer.FileSystem.DirectoryExists(sPath) Then
             My.Computer.FileSystem.CreateDirectory(sPath)
         End If

@@ -3,7 +3,7 @@
 Public Class LessonTests
 
     ''' <summary>A click on a node of the lesson tree: it is selected and NodeMouseClick raised.</summary>
-    Private Shared Sub ClickNode(f As FrmMain, tnNode As TreeNode)
+    Friend Shared Sub ClickNode(f As FrmMain, tnNode As TreeNode)
         f.TreLesson.SelectedNode = tnNode
         Ui.Invoke(f.TreLesson, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(tnNode, MouseButtons.Right, 1, 0, 0))
     End Sub
@@ -20,14 +20,14 @@ Public Class LessonTests
         Return f
     End Function
 
-    Private Shared Function Lesson(f As FrmMain) As FrmMain.exerciseobject
+    Friend Shared Function Lesson(f As FrmMain) As FrmMain.exerciseobject
         Return Ui.Field(f, "roLesson")
     End Function
 
     Private Shared bAnswerBoxShown, bCorrectBoxShown As Boolean
 
     ''' <summary>Answers the question dialog with its texts (or its check box for a choice) and OK.</summary>
-    Private Shared Sub AnswerQuestion(sQuestion As String, Optional sAnswer As String = Nothing, Optional bCorrect As Boolean = False)
+    Friend Shared Sub AnswerQuestion(sQuestion As String, Optional sAnswer As String = Nothing, Optional bCorrect As Boolean = False)
         Ui.Answer(Sub(d As Form)
                       Dim fq As FrmQuestion = CType(d, FrmQuestion)
                       bAnswerBoxShown = fq.TxtAnswer.Visible

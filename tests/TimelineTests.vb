@@ -4,7 +4,7 @@ Imports System.Threading
 ''' <summary>Jobs 13, 14 and 15: bookmarks, subtitles and images on the master track's timeline.</summary>
 Public Class TimelineTests
 
-    Private Shared Function Item(Of T As Control)(tc As TabControl, iTab As Integer) As T
+    Friend Shared Function Item(Of T As Control)(tc As TabControl, iTab As Integer) As T
         Return tc.TabPages(iTab).Controls.OfType(Of T)().First()
     End Function
 
@@ -13,10 +13,14 @@ Public Class TimelineTests
     Private Shared Function OpenWithPanel(mnuPanel As Func(Of FrmMain, ToolStripMenuItem), Optional iSeconds As Integer = 20) As FrmMain
         Dim f As FrmMain = Ui.Main
         MediaTests.OpenTrack(f, f.MnuContentFileAudio, TestMedia.Wav("timeline" & iSeconds & ".wav", iSeconds))
-        mnuPanel(f).PerformClick()
-        If f.vtActiveTags = FrmMain.VisibleTag.None Then mnuPanel(f).PerformClick()
+        OpenPanel(f, mnuPanel(f))
         Return f
     End Function
+
+    Friend Shared Sub OpenPanel(f As FrmMain, mnuPanel As ToolStripMenuItem)
+        mnuPanel.PerformClick()
+        If f.vtActiveTags = FrmMain.VisibleTag.None Then mnuPanel.PerformClick()
+    End Sub
 
     <Fact>
     Public Sub BookmarksAreAddedRenamedMovedSoughtAndDeleted()
