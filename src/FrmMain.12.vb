@@ -54,6 +54,9 @@ Partial Public Class FrmMain
             If MnuSettingsProtectionCode.Checked Then xMfx.SetAttributeValue("code", Regex.Match(MnuSettingsProtectionCode.Text, "\[(\w+)\]").Groups(1).Value)
         End If
         If sDocumentFilename <> "" Then xMfx.Add(MfxAnnotation("programtrack", New XElement("filename", Path.GetFileName(sDocumentFilename))))
+        ' The lesson comes next: opening it shows the content panels, and the timeline items
+        ' after it show theirs again.
+        If roLesson IsNot Nothing Then xMfx.Add(MfxAnnotation("html", New XElement("filename", "Exercise.rentelio")))
         For iPos As Integer = 0 To aBookmark.Length - 1
             xMfx.Add(MfxAnnotation("bookmark", New XElement("label", aBookmark(iPos).name), New XElement("starttime", XmlConvert.ToString(aBookmark(iPos).timeshow)), New XElement("guislot", iPos)))
         Next
@@ -66,7 +69,6 @@ Partial Public Class FrmMain
             End Using
         Next
         If RtfInstructions.TextLength > 0 Then xMfx.Add(MfxAnnotation("text", New XElement("filename", "instructions.rtf")))
-        If roLesson IsNot Nothing Then xMfx.Add(MfxAnnotation("html", New XElement("filename", "Exercise.rentelio")))
         Return "<?xml version=""1.0"" encoding=""utf-8""?>" & vbCrLf & xMfx.ToString()
     End Function
 

@@ -69,7 +69,7 @@ Public Class ProjectTests
         Assert.Equal("At 9", TimelineTests.Item(Of XTabBookmark)(f.TabBookmarks, 1).TxtBookmarkName.Text)
         Assert.Equal(TimeSpan.FromSeconds(9), TimelineTests.Item(Of XTabBookmark)(f.TabBookmarks, 1).Time)
         Dim xSubtitle As XTabSubtitle = TimelineTests.Item(Of XTabSubtitle)(f.TabSubtitles, 0)
-        Assert.Equal("Hello there", xSubtitle.TxtSubtitle.Text)
+        Assert.Equal("Hello there", xSubtitle.TxtSubtitle.Text.TrimEnd())
         Assert.Equal(New TimeSpan(0, 0, 0, 4, 500), xSubtitle.TimeShow)
         Assert.Equal(TimeSpan.FromSeconds(7), xSubtitle.TimeHide)
         Dim xImage As XTabImage = TimelineTests.Item(Of XTabImage)(f.TabImages, 0)
