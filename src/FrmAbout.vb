@@ -47,8 +47,9 @@ Public Class FrmAbout
         FrmMain.ReadRegistry()
     End Sub
     Private Sub BtnOK_Click(sender As Object, e As EventArgs) Handles BtnOK.Click
-        ' Hides rather than closes, so this instance stays available to be shown again.
-        Hide()
+        ' Ending the dialog hides it rather than closing it, so this instance stays available to be
+        ' shown again. (Hide() alone leaves the main window disabled under Mono.)
+        DialogResult = DialogResult.OK
     End Sub
     Private Sub BtnOpenLicenseFile_Click(sender As Object, e As EventArgs) Handles BtnOpenLicenseFile.Click
         Dim ofLicenseFile As New OpenFileDialog

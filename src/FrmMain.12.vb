@@ -420,9 +420,9 @@ Partial Public Class FrmMain
         MnuLanguage.DropDownItems.Clear()
         Dim sLocaleFolder As String = Path.Combine(Application.StartupPath, "locale")
         If Not Directory.Exists(sLocaleFolder) Then Exit Sub
-        For Each sFile As String In Directory.GetFiles(sLocaleFolder, csResourceName & "*.resources").OrderBy(Function(f) f)
-            Dim sCulture As String = Path.GetFileNameWithoutExtension(Path.GetFileName(sFile).Substring(csResourceName.Length))
-            sCulture = If(sCulture = "", "en", sCulture.TrimStart("."c))
+        Dim aCultures As IEnumerable(Of String) = Directory.GetFiles(sLocaleFolder, csResourceName & "*.resources").
+            Select(Function(sFile) Path.GetFileNameWithoutExtension(Path.GetFileName(sFile).Substring(csResourceName.Length)).TrimStart("."c))
+        For Each sCulture As String In aCultures.Select(Function(s) If(s = "", "en", s)).OrderBy(Function(s) s)
             Try
                 Dim mnuItem As New ToolStripMenuItem(CultureInfo.GetCultureInfo(sCulture).NativeName) With {.Name = sCulture}
                 AddHandler mnuItem.Click, AddressOf MnuLanguage_Click

@@ -30,7 +30,7 @@ Public Class StartTests
                     Assert.Equal("(c) Test School", Study_RENTELIO_Editor.My.MyProject.Forms.FrmPreferences.TxtExerciseCopyright.Text)
                     Assert.False(f.bDebugMode)
                     Assert.False(f.MnuSettingsDebugMode.Enabled)
-                    Assert.False(f.MnuFileImportRENTELIO.Visible)
+                    Assert.False(f.MnuFileImportRENTELIO.Available)
                 Finally
                     Registry.SetValue(FrmMain.csRoot, "Copyright", "")
                     Registry.SetValue(FrmMain.csRoot, "Debug", "0")

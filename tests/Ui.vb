@@ -91,10 +91,9 @@ Public NotInheritable Class Ui
     Private Shared Sub AnswerDialogs(sender As Object, e As EventArgs)
         Dim fDialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not lSeen.Contains(f))
         If fDialog Is Nothing Then Exit Sub
-        ' A dialog is answered once it has stood for a moment, as a user's would be: Mono's file
-        ' dialog deadlocks when it closes while its thumbnail thread is still at work.
+        ' A dialog is answered once it has stood for a moment, as a user's would be.
         If Not dFirstSeen.ContainsKey(fDialog) Then dFirstSeen(fDialog) = Date.Now
-        If Date.Now - dFirstSeen(fDialog) < TimeSpan.FromSeconds(0.8) Then Exit Sub
+        If Date.Now - dFirstSeen(fDialog) < TimeSpan.FromSeconds(0.3) Then Exit Sub
         dFirstSeen.Remove(fDialog)
         lSeen.Add(fDialog)
         AddHandler fDialog.FormClosed, Sub() lSeen.Remove(fDialog)
@@ -135,7 +134,24 @@ Public NotInheritable Class Ui
         If ctlText Is Nothing Then ctlText = aControls.OfType(Of TextBox)().FirstOrDefault(Function(c) c.Visible AndAlso Not c.ReadOnly)
         ctlText.Text = sAnswer
         btn = aControls.OfType(Of Button)().FirstOrDefault(Function(b) {"Open", "Save", "OK"}.Contains(b.Text.Replace("&", "")))
-        btn.PerformClick()
+        ' Mono's file dialog makes its thumbnails on a thread that holds a lock while it waits on
+        ' this one, and closing takes that lock: the dialog is closed holding it, between two
+        ' thumbnails, so that the thread stops after the next.
+        Dim oThumbnails As Object = aControls.Where(Function(c) c.GetType().Name = "MWFFileView").
+            Select(Function(c) c.GetType().GetField("thumbCreator", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c)).FirstOrDefault(Function(o) o IsNot Nothing)
+        Dim oLock As Object = oThumbnails?.GetType().GetField("lockobject", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(oThumbnails)
+        If oLock Is Nothing Then
+            btn.PerformClick()
+            Exit Sub
+        End If
+        Do Until Monitor.TryEnter(oLock)
+            Application.DoEvents()
+        Loop
+        Try
+            btn.PerformClick()
+        Finally
+            Monitor.Exit(oLock)
+        End Try
     End Sub
 
     Private Shared Function AllControls(ctlParent As Control) As List(Of Control)
