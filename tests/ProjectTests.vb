@@ -33,6 +33,7 @@ Public Class ProjectTests
         TimelineTests.Item(Of XTabImage)(f.TabImages, 0).BtnImageSelect.PerformClick()
         f.MnuContentInstructions.PerformClick()
         f.RtfInstructions.Text = "Read carefully."
+        f.ChkInstClose.Checked = True
 
         f.MnuContentExercise.PerformClick()
         File.Copy(Picture, Path.Combine(f.sMyRentelioFolder, "images", "map.png"), True)
@@ -111,6 +112,7 @@ Public Class ProjectTests
                 f.MnuFileOpen.PerformClick()
                 Assert.Equal("Study RENTELIO Editor - trip", f.Text)
                 AssertProject(f)
+                Assert.True(f.ChkInstClose.Checked)
 
                 Ui.Answer("OK", "OK")
                 f.MnuFileSave.PerformClick()
