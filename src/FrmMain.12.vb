@@ -13,7 +13,10 @@ Partial Public Class FrmMain
     Inherits Form
 
 #Region "Declaration"
-
+    ''' <summary>
+    ''' A SubRip time: 62.345 seconds is "00:01:02,345".
+    ''' </summary>
+    Private Const csTimeSRT As String = "hh\:mm\:ss\,fff"
 #End Region
 
     ''' <summary>
@@ -108,18 +111,15 @@ Partial Public Class FrmMain
         Return TimeSpan.FromSeconds(Double.Parse(sTime, CultureInfo.InvariantCulture))
     End Function
 
-    ''' <summary>
-    ''' A SubRip time, "00:01:02,345".
-    ''' </summary>
     Private Function ConvertSRTToTimeSpan(sTime As String) As TimeSpan
-        Return TimeSpan.ParseExact(sTime.Trim(), "hh\:mm\:ss\,fff", CultureInfo.InvariantCulture)
+        Return TimeSpan.ParseExact(sTime.Trim(), csTimeSRT, CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>
     ''' A SubRip time line with its line break: "00:01:02,345 --> 00:01:04,000".
     ''' </summary>
     Private Function ConvertTimeSpanToSRT(tShow As TimeSpan, tHide As TimeSpan) As String
-        Return tShow.ToString("hh\:mm\:ss\,fff") & " --> " & tHide.ToString("hh\:mm\:ss\,fff") & vbCrLf
+        Return tShow.ToString(csTimeSRT) & " --> " & tHide.ToString(csTimeSRT) & vbCrLf
     End Function
 
     ''' <summary>
@@ -217,6 +217,13 @@ Partial Public Class FrmMain
     ''' </summary>
     Private Function RegistryFlag(sName As String) As Boolean
         Return CStr(Registry.GetValue(csRoot, sName, "0")) = "1"
+    End Function
+
+    ''' <summary>
+    ''' The pictures that BuildExerciseContent found named in the lesson, in the user's pictures folder.
+    ''' </summary>
+    Private Function IncludedPictures() As IEnumerable(Of String)
+        Return aIncludedImages.Take(iImagesToInclude).Select(Function(sImage) Path.Combine(Path.Combine(sMyRentelioFolder, "images"), Path.GetFileName(sImage))).Distinct()
     End Function
 
     Private Function MfxAnnotation(sType As String, ParamArray xChildren As XElement()) As XElement
@@ -360,7 +367,7 @@ Partial Public Class FrmMain
         Using zipProject As ZipArchive = ZipFile.Open(sProjectFullName, ZipArchiveMode.Create)
             If sDocumentFilename <> "" AndAlso File.Exists(sDocumentFilename) Then zipProject.CreateEntryFromFile(sDocumentFilename, "track/" & Path.GetFileName(sDocumentFilename))
             Dim lPictures As List(Of String) = aImage.Select(Function(x) x.filename).ToList()
-            If sExercise IsNot Nothing Then lPictures.AddRange(aIncludedImages.Take(iImagesToInclude).Select(Function(sImage) Path.Combine(Path.Combine(sMyRentelioFolder, "images"), Path.GetFileName(sImage))))
+            If sExercise IsNot Nothing Then lPictures.AddRange(IncludedPictures())
             For Each sPicture As String In lPictures.Where(Function(s) File.Exists(s)).GroupBy(Function(s) Path.GetFileName(s)).Select(Function(g) g.First())
                 zipProject.CreateEntryFromFile(sPicture, "images/" & Path.GetFileName(sPicture))
             Next
@@ -386,9 +393,8 @@ Partial Public Class FrmMain
         BackupExistingFile(dlgZip.FileName)
         Using zipLesson As ZipArchive = ZipFile.Open(dlgZip.FileName, ZipArchiveMode.Create)
             WriteZipEntry(zipLesson, "exercises.json", sJson)
-            For Each sImage As String In aIncludedImages.Take(iImagesToInclude).Select(Function(s) Path.GetFileName(s)).Distinct()
-                Dim sPicture As String = Path.Combine(Path.Combine(sMyRentelioFolder, "images"), sImage)
-                If File.Exists(sPicture) Then zipLesson.CreateEntryFromFile(sPicture, "images/" & sImage)
+            For Each sPicture As String In IncludedPictures().Where(Function(s) File.Exists(s))
+                zipLesson.CreateEntryFromFile(sPicture, "images/" & Path.GetFileName(sPicture))
             Next
         End Using
         MsgBox("ZIP" & Environment.NewLine & Localize("filCompileSuccess", "File successfully generated."), vbInformation + vbOKOnly, csAppName)
