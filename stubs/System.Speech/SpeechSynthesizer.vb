@@ -23,7 +23,6 @@ Namespace Synthesis
         NotSet
         Male
         Female
-        Neutral
     End Enum
 
     Public Class VoiceInfo
