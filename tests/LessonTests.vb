@@ -20,6 +20,14 @@ Public Class LessonTests
         Return f
     End Function
 
+    ''' <summary>Adds activities to an exercise from its node's menu, one menu item each.</summary>
+    Friend Shared Sub AddActivities(f As FrmMain, tnExercise As TreeNode, ParamArray aMenus As ToolStripMenuItem())
+        For Each mnuAdd As ToolStripMenuItem In aMenus
+            ClickNode(f, tnExercise)
+            mnuAdd.PerformClick()
+        Next
+    End Sub
+
     Friend Shared Function Lesson(f As FrmMain) As FrmMain.exerciseobject
         Return Ui.Field(f, "roLesson")
     End Function
@@ -113,10 +121,7 @@ Public Class LessonTests
             Sub()
                 Dim f As FrmMain = NewLesson(1)
                 Dim tnExercise As TreeNode = f.TreLesson.Nodes(0).Nodes(0)
-                For Each mnuAdd As ToolStripMenuItem In {f.PopExAddDescription, f.PopExAddTextArea, f.PopExAddGapfill, f.PopExAddQuestion, f.PopExAddMatches, f.PopExAddChoices}
-                    ClickNode(f, tnExercise)
-                    mnuAdd.PerformClick()
-                Next
+                AddActivities(f, tnExercise, f.PopExAddDescription, f.PopExAddTextArea, f.PopExAddGapfill, f.PopExAddQuestion, f.PopExAddMatches, f.PopExAddChoices)
                 Dim aSets As List(Of FrmMain.mffset) = Lesson(f).exercises(0).sets
                 Assert.Equal({"description", "textarea", "gapfill", "questions", "matches", "choices"}, aSets.Select(Function(x) x.type).ToArray())
 
@@ -190,10 +195,7 @@ Public Class LessonTests
             Sub()
                 Dim f As FrmMain = NewLesson(1)
                 Dim tnExercise As TreeNode = f.TreLesson.Nodes(0).Nodes(0)
-                For Each mnuAdd As ToolStripMenuItem In {f.PopExAddDescription, f.PopExAddGapfill, f.PopExAddQuestion}
-                    ClickNode(f, tnExercise)
-                    mnuAdd.PerformClick()
-                Next
+                AddActivities(f, tnExercise, f.PopExAddDescription, f.PopExAddGapfill, f.PopExAddQuestion)
                 ClickNode(f, tnExercise.Nodes(0))
                 f.BtnNodeDown.PerformClick()
                 ClickNode(f, tnExercise.Nodes(2))
@@ -209,10 +211,7 @@ Public Class LessonTests
 
     <Fact>
     Public Sub TheHtmlEditorWritesItsTagsAndInsertsAPicture()
-        Dim sPicture As String = Path.Combine(TestMedia.Folder, "map.png")
-        Using bmpMap As New Bitmap(16, 16)
-            bmpMap.Save(sPicture, Imaging.ImageFormat.Png)
-        End Using
+        Dim sPicture As String = TestMedia.Png("map.png", 16, 16)
         Ui.Run(
             Sub()
                 Dim f As FrmMain = NewLesson(0)

@@ -4,15 +4,12 @@ Imports System.Threading
 ''' <summary>Jobs 2 and 3 and the start with a project: File > New, Save, Save As and Open.</summary>
 Public Class ProjectTests
 
-    Public Shared ReadOnly Picture As String = Path.Combine(TestMedia.Folder, "slide.png")
 
     ''' <summary>A project with every item type, made through the panels as a user makes it: a
     ''' 20-second WAV, two bookmarks, a subtitle, an image with its picture, instructions, and a
     ''' lesson with an HTML picture and two exercises holding the activity types.</summary>
     Friend Shared Function BuildProject() As FrmMain
-        Using bmpSlide As New Bitmap(32, 24)
-            bmpSlide.Save(Picture, Imaging.ImageFormat.Png)
-        End Using
+        Dim sPicture As String = TestMedia.Png("slide.png", 32, 24)
         Dim f As FrmMain = Ui.Main
         MediaTests.OpenTrack(f, f.MnuContentFileAudio, TestMedia.Wav("project.wav", 20))
         TimelineTests.OpenPanel(f, f.MnuContentBookmarks)
@@ -29,14 +26,14 @@ Public Class ProjectTests
         xSubtitle.TxtSubtitle.Text = "Hello there"
         TimelineTests.OpenPanel(f, f.MnuContentImages)
         Ui.ClickLastTab(f.TabImages)
-        Ui.Answer(Picture)
+        Ui.Answer(sPicture)
         TimelineTests.Item(Of XTabImage)(f.TabImages, 0).BtnImageSelect.PerformClick()
         f.MnuContentInstructions.PerformClick()
         f.RtfInstructions.Text = "Read carefully."
         f.ChkInstClose.Checked = True
 
         f.MnuContentExercise.PerformClick()
-        File.Copy(Picture, Path.Combine(f.sMyRentelioFolder, "images", "map.png"), True)
+        File.Copy(sPicture, Path.Combine(f.sMyRentelioFolder, "images", "map.png"), True)
         f.TxtRootName.Text = "Trip"
         f.TxtRootDescription.Text = "See <img src=""/images/map.png"">"
         f.BtnRootValid.PerformClick()
@@ -44,14 +41,8 @@ Public Class ProjectTests
             LessonTests.ClickNode(f, f.TreLesson.Nodes(0))
             f.PopRootExerciseAdd.PerformClick()
         Next
-        For Each mnuAdd As ToolStripMenuItem In {f.PopExAddDescription, f.PopExAddTextArea, f.PopExAddGapfill}
-            LessonTests.ClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
-            mnuAdd.PerformClick()
-        Next
-        For Each mnuAdd As ToolStripMenuItem In {f.PopExAddQuestion, f.PopExAddMatches, f.PopExAddChoices}
-            LessonTests.ClickNode(f, f.TreLesson.Nodes(0).Nodes(1))
-            mnuAdd.PerformClick()
-        Next
+        LessonTests.AddActivities(f, f.TreLesson.Nodes(0).Nodes(0), f.PopExAddDescription, f.PopExAddTextArea, f.PopExAddGapfill)
+        LessonTests.AddActivities(f, f.TreLesson.Nodes(0).Nodes(1), f.PopExAddQuestion, f.PopExAddMatches, f.PopExAddChoices)
         LessonTests.ClickNode(f, f.TreLesson.Nodes(0).Nodes(0).Nodes(2))
         f.TxtActGapfill.Text = "A <gap>big</gap> city."
         f.BtnActGapfillOK.PerformClick()

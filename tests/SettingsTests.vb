@@ -20,10 +20,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub PreferencesAreSavedRestoredAndReachTheWaveform()
-        Dim sPicture As String = Path.Combine(TestMedia.Folder, "logo.png")
-        Using bmpLogo As New Bitmap(8, 8)
-            bmpLogo.Save(sPicture, Imaging.ImageFormat.Png)
-        End Using
+        Dim sPicture As String = TestMedia.Png("logo.png", 8, 8)
         Dim bKeptOpen As Boolean
         Ui.Run(
             Sub()

@@ -16,6 +16,15 @@ Public NotInheritable Class TestMedia
         Return sFile
     End Function
 
+    ''' <summary>A blank PNG picture.</summary>
+    Public Shared Function Png(sName As String, iWidth As Integer, iHeight As Integer) As String
+        Dim sFile As String = Path.Combine(Folder, sName)
+        Using bmpPicture As New Bitmap(iWidth, iHeight)
+            bmpPicture.Save(sFile, Imaging.ImageFormat.Png)
+        End Using
+        Return sFile
+    End Function
+
     ''' <summary>A file made by ffmpeg from its built-in test sources.</summary>
     Public Shared Function Ffmpeg(sName As String, sArguments As String) As String
         Dim sFile As String = Path.Combine(Folder, sName)

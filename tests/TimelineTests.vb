@@ -192,10 +192,7 @@ Public Class TimelineTests
 
     <Fact>
     Public Sub ImagesAreAddedGivenAPictureTimedAndDeleted()
-        Dim sPicture As String = Path.Combine(TestMedia.Folder, "slide.png")
-        Using bmpSlide As New Bitmap(32, 24)
-            bmpSlide.Save(sPicture, Imaging.ImageFormat.Png)
-        End Using
+        Dim sPicture As String = TestMedia.Png("slide.png", 32, 24)
         Ui.Run(
             Sub()
                 Dim f As FrmMain = OpenWithPanel(Function(m) m.MnuContentImages)
