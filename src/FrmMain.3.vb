@@ -87,7 +87,7 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub popExDelete_Click(sender As Object, e As EventArgs) Handles PopExDelete.Click
-        Dim exNo As Integer = TreLesson.SelectedNode.Index
+        Dim exNo As Integer = tnCurrentNode.Index
         Dim exercises As List(Of exercise) = roLesson.exercises
 
         ' Every exercise after the deleted one moves down one place, so its id, order and set
@@ -193,6 +193,7 @@ Partial Public Class FrmMain
                     .id = j,
                     .exercise_id = newid,
                     .type = newSet.type,
+                    .enforcecase = newSet.enforcecase,
                     .order = j
                 }
                 Select Case newSet.type
@@ -284,11 +285,10 @@ Partial Public Class FrmMain
 
 
     Private Sub PopActivityDelete_Click(sender As Object, e As EventArgs) Handles PopActivityDelete.Click
-        ' This reverses the tag packing. For example, 3003 / 1000 - 1 = 2.003, which becomes 2
-        ' when converted to Integer.
-        Dim exNo As Integer = tnCurrentNode.Parent.Tag / 1000 - 1
+        ' The exercise node's position under the root is the exercise's index.
+        Dim exNo As Integer = tnCurrentNode.Parent.Index
         ' The node's position under its exercise node is taken as its index in sets.
-        Dim acNo As Integer = TreLesson.SelectedNode.Index
+        Dim acNo As Integer = tnCurrentNode.Index
         Dim exercises As List(Of exercise) = roLesson.exercises
         Dim currentexercise As exercise = exercises(exNo)
         Dim sets As List(Of mffset) = currentexercise.sets

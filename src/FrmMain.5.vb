@@ -213,9 +213,9 @@ Partial Public Class FrmMain
         If FrmQuestion.ShowDialog = Windows.Forms.DialogResult.OK Then
             bDocumentModified = True
             BtnActMatchesOK.BackColor = cModified
-            BtnActMatchesOK_Click(Nothing, Nothing)
 
             GrdActMatches.Rows.Add(New Object() {FrmQuestion.TxtQuestion.Text, FrmQuestion.TxtAnswer.Text})
+            BtnActMatchesOK_Click(Nothing, Nothing)
 
             BtnActMatchesMoveDown.Visible = False
             BtnActMatchesMoveUp.Visible = GrdActMatches.Rows.Count > 0

@@ -1778,6 +1778,7 @@ Partial Class FrmMain
         'BtnPanelContent
         '
         Me.BtnPanelContent.BackColor = System.Drawing.Color.White
+        Me.BtnPanelContent.ContextMenuStrip = Me.PopPanels
         Me.BtnPanelContent.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.BtnPanelContent.Image = CType(resources.GetObject("BtnPanelContent.Image"), System.Drawing.Image)
         Me.BtnPanelContent.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -1786,6 +1787,7 @@ Partial Class FrmMain
         Me.BtnPanelContent.Size = New System.Drawing.Size(115, 30)
         Me.BtnPanelContent.TabIndex = ciPixPerSec
         Me.BtnPanelContent.TabStop = False
+        Me.BtnPanelContent.Tag = "7"
         Me.BtnPanelContent.Text = "Content"
         Me.BtnPanelContent.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.BtnPanelContent.UseVisualStyleBackColor = False

@@ -5,6 +5,11 @@ Public Class LessonTests
     ''' <summary>A click on a node of the lesson tree: it is selected and NodeMouseClick raised.</summary>
     Friend Shared Sub ClickNode(f As FrmMain, tnNode As TreeNode)
         f.TreLesson.SelectedNode = tnNode
+        RightClickNode(f, tnNode)
+    End Sub
+
+    ''' <summary>A right click on a node, which opens its menu: NodeMouseClick raised, the selection left as it was.</summary>
+    Private Shared Sub RightClickNode(f As FrmMain, tnNode As TreeNode)
         Ui.Invoke(f.TreLesson, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(tnNode, MouseButtons.Right, 1, 0, 0))
     End Sub
 
@@ -93,11 +98,15 @@ Public Class LessonTests
                 Assert.Equal("Listen", tnRoot.Nodes(0).Text)
 
                 f.PopExAddQuestion.PerformClick()
+                AddActivities(f, tnRoot.Nodes(0), f.PopExAddGapfill)
+                ClickNode(f, tnRoot.Nodes(0).Nodes(1))
+                f.ChkCase.Checked = True
+                f.BtnActGapfillOK.PerformClick()
                 ClickNode(f, tnRoot.Nodes(0))
                 f.PopExDuplicate.PerformClick()
                 Assert.Equal(3, Lesson(f).exercises.Count)
                 Assert.Equal("Listen (Copy)", f.TreLesson.Nodes(0).Nodes(2).Text)
-                Assert.Equal("questions", Lesson(f).exercises(2).sets(0).type)
+                Assert.Equal({"questions|", "gapfill|1"}, Lesson(f).exercises(2).sets.Select(Function(x) x.type & "|" & x.enforcecase).ToArray())
 
                 ClickNode(f, f.TreLesson.Nodes(0).Nodes(2))
                 f.BtnNodeUp.PerformClick()
@@ -107,7 +116,7 @@ Public Class LessonTests
                 f.BtnNodeDown.PerformClick()
                 Assert.Equal({"Listen (Copy)", "Listen", "Exercise 2"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
 
-                ClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
+                RightClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
                 f.PopExDelete.PerformClick()
                 Assert.Equal({"Listen", "Exercise 2"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
                 Assert.Equal(2, f.TreLesson.Nodes(0).Nodes.Count)
@@ -171,7 +180,9 @@ Public Class LessonTests
                 AnswerQuestion("cat", "le chat")
                 f.BtnActMatchEdit.PerformClick()
                 f.BtnActMatchesOK.PerformClick()
-                Assert.Equal({"dog|chien", "cat|le chat"}, aSets(4).matches.Select(Function(m) m.match1 & "|" & m.match2).ToArray())
+                AnswerQuestion("bird", "oiseau")
+                f.BtnActMatchAdd.PerformClick()
+                Assert.Equal({"dog|chien", "cat|le chat", "bird|oiseau"}, aSets(4).matches.Select(Function(m) m.match1 & "|" & m.match2).ToArray())
 
                 ClickNode(f, tnExercise.Nodes(5))
                 AnswerQuestion("Paris", bCorrect:=True)
@@ -193,7 +204,7 @@ Public Class LessonTests
     Public Sub ActivitiesAreMovedAndDeleted()
         Ui.Run(
             Sub()
-                Dim f As FrmMain = NewLesson(1)
+                Dim f As FrmMain = NewLesson(2)
                 Dim tnExercise As TreeNode = f.TreLesson.Nodes(0).Nodes(0)
                 AddActivities(f, tnExercise, f.PopExAddDescription, f.PopExAddGapfill, f.PopExAddQuestion)
                 ClickNode(f, tnExercise.Nodes(0))
@@ -202,10 +213,18 @@ Public Class LessonTests
                 f.BtnNodeUp.PerformClick()
                 Assert.Equal({"gapfill", "questions", "description"}, Lesson(f).exercises(0).sets.Select(Function(x) x.type).ToArray())
                 Assert.Equal({"Gapfill", "Questions & Answers", "Description"}, tnExercise.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text.Replace(" field", "")).ToArray())
-                ClickNode(f, tnExercise.Nodes(0))
+                RightClickNode(f, tnExercise.Nodes(0))
                 f.PopActivityDelete.PerformClick()
                 Assert.Equal({"questions", "description"}, Lesson(f).exercises(0).sets.Select(Function(x) x.type).ToArray())
                 Assert.Equal(2, tnExercise.Nodes.Count)
+
+                ClickNode(f, f.TreLesson.Nodes(0).Nodes(1))
+                f.BtnNodeUp.PerformClick()
+                AddActivities(f, f.TreLesson.Nodes(0).Nodes(0), f.PopExAddGapfill)
+                RightClickNode(f, f.TreLesson.Nodes(0).Nodes(0).Nodes(0))
+                f.PopActivityDelete.PerformClick()
+                Assert.Empty(Lesson(f).exercises(0).sets)
+                Assert.Equal({"questions", "description"}, Lesson(f).exercises(1).sets.Select(Function(x) x.type).ToArray())
             End Sub)
     End Sub
 
@@ -303,6 +322,11 @@ Public Class LessonTests
                 f.popPanelHide.PerformClick()
                 f.PopPanels.Close()
                 Assert.False(f.PnlBookmarks.Visible)
+                f.MnuContentExercise.PerformClick()
+                Ui.RightClick(f.BtnPanelContent)
+                f.popPanelHide.PerformClick()
+                f.PopPanels.Close()
+                Assert.False(f.PnlContentExercise.Visible)
             End Sub)
     End Sub
 End Class
