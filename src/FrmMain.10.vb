@@ -107,6 +107,8 @@ Partial Public Class FrmMain
                 iFullSecondsToDisplay = iMainSecondsToDisplay + NumExtraTime.Value
 
                 ' re-create the audio reader and play/new
+                TmrAudio.Stop()
+                auWaveOut.Stop()
                 auReader = New AudioFileReader(sDocumentFilename)
                 ' The existing output device is re-initialised with the new reader.
                 auWaveOut.Init(auReader)

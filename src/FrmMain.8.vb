@@ -20,6 +20,8 @@ Partial Public Class FrmMain
             ' Releases the currently loaded audio, which may be the very file about to be
             ' overwritten.
             If Not auReader Is Nothing Then
+                TmrAudio.Stop()
+                auWaveOut.Stop()
                 auReader.Close()
             End If
             Dim svRecord As New SpeechSynthesizer

@@ -12,6 +12,17 @@ Public Class MediaTests
         mnuTrack.PerformClick()
     End Sub
 
+    ''' <summary>Opens a one-second WAV as the master track and plays it to its end.</summary>
+    Public Shared Sub PlayAShortTrackToItsEnd()
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                OpenTrack(f, f.MnuContentFileAudio, TestMedia.Wav("short.wav", 1))
+                f.BtnAudioPlay.PerformClick()
+            End Sub)
+        Thread.Sleep(1800)
+    End Sub
+
     ''' <summary>Pixels of the timeline's waveform band (y 80 to 140) that are not the background.</summary>
     Private Shared Function WavePixels(f As FrmMain, xFrom As Integer, xTo As Integer) As Integer
         Dim bmp As Bitmap = Ui.Field(f, "bmp")
@@ -61,6 +72,19 @@ Public Class MediaTests
                 f.BtnAudioStop.PerformClick()
                 Assert.Equal("00:00.000", f.LblMediaPosition.Text)
                 Assert.Equal(TimeSpan.Zero, f.auReader.CurrentTime)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ASecondWavOpensAfterTheFirstPlayedToItsEnd()
+        PlayAShortTrackToItsEnd()
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                Ui.Answer(TestMedia.Wav("second.wav", 4))
+                f.MnuContentFileAudio.PerformClick()
+                Assert.Equal("00:04.000", f.LblMediaDuration.Text)
+                Assert.True(WavePixels(f, 42, 58) > 300)
             End Sub)
     End Sub
 

@@ -99,6 +99,23 @@ Public Class SpeechTests
     End Sub
 
     <Fact>
+    Public Sub CreateAfterATrackHasPlayedWritesItsFile()
+        Dim sWav As String = Path.Combine(TestMedia.Folder, "after.wav")
+        MediaTests.PlayAShortTrackToItsEnd()
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                f.MnuContentFileTTS.PerformClick()
+                f.RtfTTS.Text = "Hello."
+                Ui.Answer(sWav)
+                f.BtnRecordTTS.PerformClick()
+                Assert.Empty(Ui.Messages)
+                Assert.True(File.Exists(sWav))
+                Assert.Equal("after.wav", f.TxtMediaFilename.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CreateWithNoVoiceSelectedGivesItsMessage()
         Ui.Run(
             Sub()
