@@ -149,9 +149,11 @@ Partial Public Class FrmMain
                     Dim lTemp As Long = 0L
                     ' LibVLC reports no positive duration until the media has been parsed, and
                     ' playing starts the parse. This loop spins until a positive value appears,
-                    ' and the player is stopped right after.
+                    ' and the player is stopped right after; a media that ends or fails first
+                    ' goes to the message below.
                     Do While lTemp <= 0
                         lTemp = mPlayer.Media.Duration
+                        If mPlayer.State = VLCState.Ended Or mPlayer.State = VLCState.Error Then Throw New InvalidDataException(sMediaFile)
                     Loop
                     mPlayer.Stop()
                     tMediaDuration = TimeSpan.FromMilliseconds(lTemp)

@@ -384,8 +384,8 @@ Partial Public Class FrmMain
         Select Case mPlayer.State
             Case VLCState.Stopped
                 ' Starting from Stopped resumes at the last timeline click, not at zero.
-                mPlayer.Time = tLastPositionClicked.TotalMilliseconds
                 mPlayer.Play()
+                mPlayer.Time = tLastPositionClicked.TotalMilliseconds
                 BtnVideoPlay.Image = PicPause.Image
                 TmrVideo.Start()
             Case VLCState.Paused
@@ -408,9 +408,9 @@ Partial Public Class FrmMain
     Private Sub TmrVideo_Tick(sender As Object, e As EventArgs) Handles TmrVideo.Tick
         Dim tCurrent As TimeSpan = TimeSpan.FromMilliseconds(mPlayer.Time)
 
-        ' Past the media duration, video is stopped outright. The next Play then starts again from
-        ' the last clicked position.
-        If tCurrent > tMediaDuration Then
+        ' Past the media duration, or at the media's end, video is stopped outright. The next Play
+        ' then starts again from the last clicked position.
+        If tCurrent > tMediaDuration Or mPlayer.State = VLCState.Ended Then
             BtnVideoPlay.Image = PicPlay.Image
             mPlayer.Stop()
         End If

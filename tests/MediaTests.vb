@@ -109,14 +109,17 @@ Public Class MediaTests
     End Sub
 
     <Fact>
-    Public Sub AWmaTrackGivesItsMessage()
+    Public Sub AWmaTrackAndABrokenVideoGiveTheirMessage()
         Dim sWma As String = Path.Combine(TestMedia.Folder, "voice.wma")
         File.Copy(TestMedia.Wav("voice.wav", 1), sWma, True)
+        Dim sMp4 As String = Path.Combine(TestMedia.Folder, "broken.mp4")
+        File.WriteAllText(sMp4, "This is not a video.")
         Ui.Run(
             Sub()
                 Dim f As FrmMain = Ui.Main
                 OpenTrack(f, f.MnuContentFileAudio, sWma)
-                Assert.Contains("Impossible to get the media duration...", Ui.Messages)
+                OpenTrack(f, f.MnuContentFileVideo, sMp4)
+                Assert.Equal(2, Ui.Messages.Where(Function(s) s = "Impossible to get the media duration...").Count())
             End Sub)
     End Sub
 
@@ -142,6 +145,31 @@ Public Class MediaTests
                 Assert.Equal(VLCState.Paused, f.mPlayer.State)
                 f.BtnVideoStop.PerformClick()
                 Assert.Equal("00:00.000", f.LblMediaPosition.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnMp4PlaysFromTheClickedTimeAndAgainAfterItsEnd()
+        Dim sMp4 As String = TestMedia.Mp4("five.mp4", 5)
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                OpenTrack(f, f.MnuContentFileVideo, sMp4)
+                Ui.Click(f.PicGraphe, 40 + 30, 100)
+                f.BtnVideoPlay.PerformClick()
+            End Sub)
+        Thread.Sleep(700)
+        Ui.Run(Sub() Assert.InRange(Ui.Main.mPlayer.Time, 2500L, 4500L))
+        ' The clip has ended 2.5 s later; Play starts it again from the clicked time.
+        Thread.Sleep(2500)
+        Ui.Run(Sub() Ui.Main.BtnVideoPlay.PerformClick())
+        Thread.Sleep(700)
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                Assert.Equal(VLCState.Playing, f.mPlayer.State)
+                Assert.InRange(f.mPlayer.Time, 2500L, 4500L)
+                f.BtnVideoStop.PerformClick()
             End Sub)
     End Sub
 End Class
