@@ -223,10 +223,11 @@ Partial Public Class FrmMain
         ' -- Read preferences
         ReadRegistry()
         ' -- Set TTS
+        Dim sStoredVoice As String = sSelectedTTSVoice
         GetAvailableVoices()
         ' This must come after GetAvailableVoices has filled the list, or the saved voice name
-        ' cannot match an entry.
-        CmbTTS.Text = sSelectedTTSVoice
+        ' cannot match an entry. GetAvailableVoices selects the first voice, hence the copy.
+        CmbTTS.Text = sStoredVoice
         ' -- Set windows sizes/positions
         sDocumentFilename = ""
         Size = MinimumSize

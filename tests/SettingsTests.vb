@@ -2,7 +2,8 @@ Imports System.Resources
 Imports Microsoft.Win32
 
 ''' <summary>Jobs 7, 19, 20 and 21: Preferences, the Language and Settings menus, About and the
-''' licence. A "next start" is a new default instance of the window, loaded as at a start.</summary>
+''' licence, and the voice chosen in job 11. A "next start" is a new default instance of the window,
+''' loaded as at a start.</summary>
 Public Class SettingsTests
 
     Private Shared Function Restart() As FrmMain
@@ -124,6 +125,22 @@ Public Class SettingsTests
                     Assert.Equal("Protection code", f.MnuSettingsProtectionCode.Text)
                 Next
                 Restart()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheChosenVoiceIsRestoredAtTheNextStart()
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                f.MnuFileNew.PerformClick()
+                f.MnuContentFileTTS.PerformClick()
+                Dim sVoice As String = f.CmbTTS.Items(f.CmbTTS.Items.Count - 1)
+                f.CmbTTS.SelectedItem = sVoice
+                f = Restart()
+                Assert.Equal(sVoice, f.CmbTTS.Text)
+                Assert.Equal(sVoice, f.sSelectedTTSVoice)
+                Assert.Equal(sVoice, Registry.GetValue(FrmMain.csRoot, "TTS voice", ""))
             End Sub)
     End Sub
 
