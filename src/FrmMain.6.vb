@@ -393,6 +393,7 @@ Partial Public Class FrmMain
             With PB
                 .Name = "xImgPic" & (iPos + 1).ToString
                 .SizeMode = PictureBoxSizeMode.AutoSize
+                .Size = PicImg.Size
                 .Tag = (iPos + 1).ToString
                 ' Works on a clone so that drawing the number does not alter the PicImg template
                 ' shared by all markers.
@@ -475,6 +476,7 @@ Partial Public Class FrmMain
             .BackColor = Color.Transparent,
             .Image = PicImg.Image.Clone(),
             .SizeMode = PictureBoxSizeMode.AutoSize,
+            .Size = PicImg.Size,
             .Tag = Tb.Text
         }
         Dim g As Graphics = Graphics.FromImage(PB.Image)  ' Image needs to be an object

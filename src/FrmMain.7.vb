@@ -171,6 +171,7 @@ Partial Public Class FrmMain
             Dim pic As New PictureBox With {
                 .Name = "xSubPic" & (iPos + 1).ToString,
                 .SizeMode = PictureBoxSizeMode.AutoSize,
+                .Size = PicSub.Size,
                 .Tag = (iPos + 1).ToString,
                 .Image = CType(PicSub.Image.Clone, Image)
             }
@@ -241,6 +242,7 @@ Partial Public Class FrmMain
         Dim pic As New PictureBox With {
             .Name = "xSubPic" & xSubtitleTab.Text,
             .SizeMode = PictureBoxSizeMode.AutoSize,
+            .Size = PicSub.Size,
             .Tag = xSubtitleTab.Text,
             .Image = CType(PicSub.Image.Clone, Image),
             .BackColor = Color.Transparent
@@ -423,6 +425,7 @@ Partial Public Class FrmMain
             Dim pic As New PictureBox With {
                 .Name = "xBkPic" & (iPos + 1).ToString,
                 .SizeMode = PictureBoxSizeMode.AutoSize,
+                .Size = PicBk.Size,
                 .Tag = (iPos + 1).ToString,
                 .Image = CType(PicBk.Image.Clone, Image)
             }

@@ -66,6 +66,31 @@ Public Class TimelineTests
     End Sub
 
     <Fact>
+    Public Sub MarkersAreNumberedAtTheirTimesAfterAZoomChange()
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = OpenWithPanel(Function(m) m.MnuContentBookmarks)
+                Ui.Click(f.PicGraphe, 40 + 30, 100)
+                Ui.ClickLastTab(f.TabBookmarks)
+                OpenPanel(f, f.MnuContentSubtitles)
+                Ui.ClickLastTab(f.TabSubtitles)
+                OpenPanel(f, f.MnuContentImages)
+                Ui.ClickLastTab(f.TabImages)
+                ' A subtitle added while the track is stopped starts at 0:00, the others at the click.
+                ' The zoom outlives File > New, so it is set back at the end.
+                For Each iZoom In {0, 1, 0}
+                    f.TrkZoom.Value = iZoom
+                    For Each k In {("xBkPic1", f.PicBk, 30), ("xSubPic1", f.PicSub, 0), ("xImgPic1", f.PicImg, 30)}
+                        Dim pic As PictureBox = f.PnlMediaR.Controls(k.Item1)
+                        Assert.Equal(40 + k.Item3 * (iZoom + 1) - k.Item2.Width \ 2, pic.Left)
+                        Dim bmpMarker As New Bitmap(pic.Image), bmpBlank As New Bitmap(k.Item2.Image)
+                        Assert.Contains(True, From x In Enumerable.Range(0, bmpBlank.Width) From y In Enumerable.Range(0, bmpBlank.Height) Select bmpMarker.GetPixel(x, y) <> bmpBlank.GetPixel(x, y))
+                    Next
+                Next
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AnAudacityLabelFileIsImportedWhateverTheCulture()
         Dim sLabels As String = Path.Combine(TestMedia.Folder, "labels.txt")
         File.WriteAllText(sLabels, "1.500000" & vbTab & "1.500000" & vbTab & "One" & vbLf & "3.250000" & vbTab & "4.000000" & vbTab & "Two" & vbLf & "12.125000" & vbTab & "12.125000" & vbTab & "Three" & vbLf)
