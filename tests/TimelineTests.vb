@@ -22,6 +22,11 @@ Public Class TimelineTests
         If f.vtActiveTags = FrmMain.VisibleTag.None Then mnuPanel.PerformClick()
     End Sub
 
+    ''' <summary>A click on the Delete button of a tab control's selected page.</summary>
+    Private Shared Sub DeleteSelected(tc As TabControl)
+        tc.SelectedTab.Controls.OfType(Of Button)().Single().PerformClick()
+    End Sub
+
     <Fact>
     Public Sub BookmarksAreAddedRenamedMovedSoughtAndDeleted()
         Ui.Run(
@@ -86,6 +91,24 @@ Public Class TimelineTests
                         Dim bmpMarker As New Bitmap(pic.Image), bmpBlank As New Bitmap(k.Item2.Image)
                         Assert.Contains(True, From x In Enumerable.Range(0, bmpBlank.Width) From y In Enumerable.Range(0, bmpBlank.Height) Select bmpMarker.GetPixel(x, y) <> bmpBlank.GetPixel(x, y))
                     Next
+                Next
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TwoItemsAreDeletedInARow()
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = OpenWithPanel(Function(m) m.MnuContentBookmarks)
+                For Each k In {(f.MnuContentBookmarks, f.TabBookmarks), (f.MnuContentSubtitles, f.TabSubtitles), (f.MnuContentImages, f.TabImages)}
+                    OpenPanel(f, k.Item1)
+                    For i = 1 To 3
+                        Ui.ClickLastTab(k.Item2)
+                    Next
+                    k.Item2.SelectedIndex = 0
+                    DeleteSelected(k.Item2)
+                    DeleteSelected(k.Item2)
+                    Assert.Equal(2, k.Item2.TabCount)
                 Next
             End Sub)
     End Sub
