@@ -22,15 +22,16 @@ Partial Public Class FrmMain
             Try
                 ' The last tab page is the one used to add a subtitle, so it is skipped and only
                 ' subtitle pages are written.
+                Dim iBlock As Integer = 0
                 For iPos = 0 To TabSubtitles.TabCount - 2
                     Dim tp As TabPage = TabSubtitles.TabPages(iPos)
                     For jPos = 0 To tp.Controls.Count - 1
                         Dim oItem As Control = tp.Controls(jPos)
                         If TypeOf oItem Is XTabSubtitle Then
                             Dim oSub As XTabSubtitle = CType(oItem, XTabSubtitle)
-                            ' The block number is the control's Tag, set to the tab number when
-                            ' the tab was created.
-                            Dim sLine As String = oSub.Tag.ToString & vbCrLf & ConvertTimeSpanToSRT(oSub.TimeShow, oSub.TimeHide) & oSub.TxtSubtitle.Text & vbCrLf
+                            ' Blocks are numbered 1 to n in the order written.
+                            iBlock += 1
+                            Dim sLine As String = iBlock.ToString & vbCrLf & ConvertTimeSpanToSRT(oSub.TimeShow, oSub.TimeHide) & oSub.TxtSubtitle.Text & vbCrLf
                             swFile.WriteLine(sLine)
                         End If
                     Next

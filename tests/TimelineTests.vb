@@ -203,7 +203,7 @@ Public Class TimelineTests
     End Sub
 
     <Fact>
-    Public Sub TwoSubtitlesExportedToSubRipComeBackTheSame()
+    Public Sub TwoSubtitlesLeftByADeleteAreExportedToSubRipFromOneAndComeBackTheSame()
         Dim sSrt As String = Path.Combine(TestMedia.Folder, "lesson.srt")
         File.Delete(sSrt)
         Ui.Run(
@@ -211,6 +211,9 @@ Public Class TimelineTests
                 Dim f As FrmMain = OpenWithPanel(Function(m) m.MnuContentSubtitles, 70)
                 Ui.ClickLastTab(f.TabSubtitles)
                 Ui.ClickLastTab(f.TabSubtitles)
+                Ui.ClickLastTab(f.TabSubtitles)
+                f.TabSubtitles.SelectedIndex = 0
+                DeleteSelected(f.TabSubtitles)
                 Dim xFirst As XTabSubtitle = Item(Of XTabSubtitle)(f.TabSubtitles, 0)
                 xFirst.TimeShow = New TimeSpan(0, 0, 0, 1, 250)
                 xFirst.TimeHide = New TimeSpan(0, 0, 0, 3, 500)
