@@ -288,6 +288,11 @@ Partial Public Class FrmMain
             End If
         Next
         TabImages.TabPages.Remove(TabImages.SelectedTab)
+        ' Mono leaves hidden the page it selects after a removal: selecting the "+ Add" page first
+        ' makes it show.
+        Tb = TabImages.SelectedTab
+        TabImages.SelectedTab = PagImageAdd
+        TabImages.SelectedTab = Tb
         ' Renumbers the remaining tabs and rebuilds every marker to match the new numbers.
         ImagesUpdateTabs()
     End Sub
@@ -393,6 +398,7 @@ Partial Public Class FrmMain
             With PB
                 .Name = "xImgPic" & (iPos + 1).ToString
                 .SizeMode = PictureBoxSizeMode.AutoSize
+                .Size = PicImg.Size
                 .Tag = (iPos + 1).ToString
                 ' Works on a clone so that drawing the number does not alter the PicImg template
                 ' shared by all markers.
@@ -475,6 +481,7 @@ Partial Public Class FrmMain
             .BackColor = Color.Transparent,
             .Image = PicImg.Image.Clone(),
             .SizeMode = PictureBoxSizeMode.AutoSize,
+            .Size = PicImg.Size,
             .Tag = Tb.Text
         }
         Dim g As Graphics = Graphics.FromImage(PB.Image)  ' Image needs to be an object
@@ -646,6 +653,11 @@ Partial Public Class FrmMain
         If TabSubtitles.SelectedIndex = TabSubtitles.TabCount Then Exit Sub
 
         TabSubtitles.TabPages.Remove(TabSubtitles.SelectedTab)
+        ' Mono leaves hidden the page it selects after a removal: selecting the "+ Add" page first
+        ' makes it show.
+        Dim tpNext As TabPage = TabSubtitles.SelectedTab
+        TabSubtitles.SelectedTab = PagStubitleAdd
+        TabSubtitles.SelectedTab = tpNext
         SubtitlesUpdateTabs()
     End Sub
 #End Region

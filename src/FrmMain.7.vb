@@ -22,15 +22,16 @@ Partial Public Class FrmMain
             Try
                 ' The last tab page is the one used to add a subtitle, so it is skipped and only
                 ' subtitle pages are written.
+                Dim iBlock As Integer = 0
                 For iPos = 0 To TabSubtitles.TabCount - 2
                     Dim tp As TabPage = TabSubtitles.TabPages(iPos)
                     For jPos = 0 To tp.Controls.Count - 1
                         Dim oItem As Control = tp.Controls(jPos)
                         If TypeOf oItem Is XTabSubtitle Then
                             Dim oSub As XTabSubtitle = CType(oItem, XTabSubtitle)
-                            ' The block number is the control's Tag, set to the tab number when
-                            ' the tab was created.
-                            Dim sLine As String = oSub.Tag.ToString & vbCrLf & ConvertTimeSpanToSRT(oSub.TimeShow, oSub.TimeHide) & oSub.TxtSubtitle.Text & vbCrLf
+                            ' Blocks are numbered 1 to n in the order written.
+                            iBlock += 1
+                            Dim sLine As String = iBlock.ToString & vbCrLf & ConvertTimeSpanToSRT(oSub.TimeShow, oSub.TimeHide) & oSub.TxtSubtitle.Text & vbCrLf
                             swFile.WriteLine(sLine)
                         End If
                     Next
@@ -171,6 +172,7 @@ Partial Public Class FrmMain
             Dim pic As New PictureBox With {
                 .Name = "xSubPic" & (iPos + 1).ToString,
                 .SizeMode = PictureBoxSizeMode.AutoSize,
+                .Size = PicSub.Size,
                 .Tag = (iPos + 1).ToString,
                 .Image = CType(PicSub.Image.Clone, Image)
             }
@@ -241,6 +243,7 @@ Partial Public Class FrmMain
         Dim pic As New PictureBox With {
             .Name = "xSubPic" & xSubtitleTab.Text,
             .SizeMode = PictureBoxSizeMode.AutoSize,
+            .Size = PicSub.Size,
             .Tag = xSubtitleTab.Text,
             .Image = CType(PicSub.Image.Clone, Image),
             .BackColor = Color.Transparent
@@ -377,6 +380,11 @@ Partial Public Class FrmMain
                 End If
             Next
             TabBookmarks.TabPages.Remove(TabBookmarks.SelectedTab)
+            ' Mono leaves hidden the page it selects after a removal: selecting the "+ Add" page
+            ' first makes it show.
+            tp = TabBookmarks.SelectedTab
+            TabBookmarks.SelectedTab = PagBookmarkAdd
+            TabBookmarks.SelectedTab = tp
             ' After removal, the remaining tabs are renumbered 1 to n and their icons are rebuilt
             ' to match.
             BookmarksUpdateTabs()
@@ -423,6 +431,7 @@ Partial Public Class FrmMain
             Dim pic As New PictureBox With {
                 .Name = "xBkPic" & (iPos + 1).ToString,
                 .SizeMode = PictureBoxSizeMode.AutoSize,
+                .Size = PicBk.Size,
                 .Tag = (iPos + 1).ToString,
                 .Image = CType(PicBk.Image.Clone, Image)
             }

@@ -22,6 +22,11 @@ Public Class TimelineTests
         If f.vtActiveTags = FrmMain.VisibleTag.None Then mnuPanel.PerformClick()
     End Sub
 
+    ''' <summary>A click on the Delete button of a tab control's selected page.</summary>
+    Private Shared Sub DeleteSelected(tc As TabControl)
+        tc.SelectedTab.Controls.OfType(Of Button)().Single().PerformClick()
+    End Sub
+
     <Fact>
     Public Sub BookmarksAreAddedRenamedMovedSoughtAndDeleted()
         Ui.Run(
@@ -62,6 +67,49 @@ Public Class TimelineTests
                 Dim tAdded As TimeSpan = Item(Of XTabBookmark)(f.TabBookmarks, 2).Time
                 Assert.InRange(tAdded.TotalSeconds, 15.5, 17.5)
                 f.BtnAudioStop.PerformClick()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MarkersAreNumberedAtTheirTimesAfterAZoomChange()
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = OpenWithPanel(Function(m) m.MnuContentBookmarks)
+                Ui.Click(f.PicGraphe, 40 + 30, 100)
+                Ui.ClickLastTab(f.TabBookmarks)
+                OpenPanel(f, f.MnuContentSubtitles)
+                Ui.ClickLastTab(f.TabSubtitles)
+                OpenPanel(f, f.MnuContentImages)
+                Ui.ClickLastTab(f.TabImages)
+                ' A subtitle added while the track is stopped starts at 0:00, the others at the click.
+                ' The zoom outlives File > New, so it is set back at the end.
+                For Each iZoom In {0, 1, 0}
+                    f.TrkZoom.Value = iZoom
+                    For Each k In {("xBkPic1", f.PicBk, 30), ("xSubPic1", f.PicSub, 0), ("xImgPic1", f.PicImg, 30)}
+                        Dim pic As PictureBox = f.PnlMediaR.Controls(k.Item1)
+                        Assert.Equal(40 + k.Item3 * (iZoom + 1) - k.Item2.Width \ 2, pic.Left)
+                        Dim bmpMarker As New Bitmap(pic.Image), bmpBlank As New Bitmap(k.Item2.Image)
+                        Assert.Contains(True, From x In Enumerable.Range(0, bmpBlank.Width) From y In Enumerable.Range(0, bmpBlank.Height) Select bmpMarker.GetPixel(x, y) <> bmpBlank.GetPixel(x, y))
+                    Next
+                Next
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TwoItemsAreDeletedInARow()
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = OpenWithPanel(Function(m) m.MnuContentBookmarks)
+                For Each k In {(f.MnuContentBookmarks, f.TabBookmarks), (f.MnuContentSubtitles, f.TabSubtitles), (f.MnuContentImages, f.TabImages)}
+                    OpenPanel(f, k.Item1)
+                    For i = 1 To 3
+                        Ui.ClickLastTab(k.Item2)
+                    Next
+                    k.Item2.SelectedIndex = 0
+                    DeleteSelected(k.Item2)
+                    DeleteSelected(k.Item2)
+                    Assert.Equal(2, k.Item2.TabCount)
+                Next
             End Sub)
     End Sub
 
@@ -155,7 +203,7 @@ Public Class TimelineTests
     End Sub
 
     <Fact>
-    Public Sub TwoSubtitlesExportedToSubRipComeBackTheSame()
+    Public Sub TwoSubtitlesLeftByADeleteAreExportedToSubRipFromOneAndComeBackTheSame()
         Dim sSrt As String = Path.Combine(TestMedia.Folder, "lesson.srt")
         File.Delete(sSrt)
         Ui.Run(
@@ -163,6 +211,9 @@ Public Class TimelineTests
                 Dim f As FrmMain = OpenWithPanel(Function(m) m.MnuContentSubtitles, 70)
                 Ui.ClickLastTab(f.TabSubtitles)
                 Ui.ClickLastTab(f.TabSubtitles)
+                Ui.ClickLastTab(f.TabSubtitles)
+                f.TabSubtitles.SelectedIndex = 0
+                DeleteSelected(f.TabSubtitles)
                 Dim xFirst As XTabSubtitle = Item(Of XTabSubtitle)(f.TabSubtitles, 0)
                 xFirst.TimeShow = New TimeSpan(0, 0, 0, 1, 250)
                 xFirst.TimeHide = New TimeSpan(0, 0, 0, 3, 500)
