@@ -109,6 +109,7 @@ Partial Public Class FrmMain
                 ' re-create the audio reader and play/new
                 TmrAudio.Stop()
                 auWaveOut.Stop()
+                auReader?.Dispose()
                 auReader = New AudioFileReader(sDocumentFilename)
                 ' The existing output device is re-initialised with the new reader.
                 auWaveOut.Init(auReader)

@@ -602,6 +602,7 @@ Partial Public Class FrmMain
             settings.TopPeakPen = New Pen(cForeColour)
 
             imgWaveForm = renderer.Render(audioFileReader, settings)
+            audioFileReader.Dispose()
         End If
     End Sub
 

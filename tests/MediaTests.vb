@@ -23,6 +23,16 @@ Public Class MediaTests
         Thread.Sleep(1800)
     End Sub
 
+    ''' <summary>Waits, five seconds at most, until the condition holds for the window.</summary>
+    Private Shared Sub WaitUntil(bCondition As Func(Of FrmMain, Boolean))
+        Dim dLimit As Date = Date.Now.AddSeconds(5)
+        Dim bDone As Boolean
+        Do
+            Thread.Sleep(100)
+            Ui.Run(Sub() bDone = bCondition(Ui.Main))
+        Loop Until bDone Or Date.Now > dLimit
+    End Sub
+
     ''' <summary>Pixels of the timeline's waveform band (y 80 to 140) that are not the background.</summary>
     Private Shared Function WavePixels(f As FrmMain, xFrom As Integer, xTo As Integer) As Integer
         Dim bmp As Bitmap = Ui.Field(f, "bmp")
@@ -158,12 +168,12 @@ Public Class MediaTests
                 Ui.Click(f.PicGraphe, 40 + 30, 100)
                 f.BtnVideoPlay.PerformClick()
             End Sub)
-        Thread.Sleep(700)
+        WaitUntil(Function(f) f.mPlayer.Time > 0)
         Ui.Run(Sub() Assert.InRange(Ui.Main.mPlayer.Time, 2500L, 4500L))
-        ' The clip has ended 2.5 s later; Play starts it again from the clicked time.
-        Thread.Sleep(2500)
+        ' At the clip's end the player is stopped; Play starts it again from the clicked time.
+        WaitUntil(Function(f) f.mPlayer.State = VLCState.Stopped)
         Ui.Run(Sub() Ui.Main.BtnVideoPlay.PerformClick())
-        Thread.Sleep(700)
+        WaitUntil(Function(f) f.mPlayer.Time > 0)
         Ui.Run(
             Sub()
                 Dim f As FrmMain = Ui.Main

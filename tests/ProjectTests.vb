@@ -5,12 +5,13 @@ Imports System.Threading
 Public Class ProjectTests
 
 
-    ''' <summary>A project with every item type, made through the panels as a user makes it: a
+    ''' <summary>A new project with every item type, made through the panels as a user makes it: a
     ''' 20-second WAV, two bookmarks, a subtitle, an image with its picture, instructions, and a
     ''' lesson with an HTML picture and two exercises holding the activity types.</summary>
     Friend Shared Function BuildProject() As FrmMain
         Dim sPicture As String = TestMedia.Png("slide.png", 32, 24)
         Dim f As FrmMain = Ui.Main
+        f.MnuFileNew.PerformClick()
         MediaTests.OpenTrack(f, f.MnuContentFileAudio, TestMedia.Wav("project.wav", 20))
         TimelineTests.OpenPanel(f, f.MnuContentBookmarks)
         For Each iSecond As Integer In {2, 9}

@@ -7,6 +7,8 @@ Imports Microsoft.Win32
 Public Class SettingsTests
 
     Private Shared Function Restart() As FrmMain
+        ' The program that ends lets go of its master track, as its process does.
+        Ui.Main.auReader?.Dispose()
         Study_RENTELIO_Editor.My.MyProject.Forms.FrmMain = Nothing
         Study_RENTELIO_Editor.My.MyProject.Forms.FrmPreferences = Nothing
         Study_RENTELIO_Editor.My.MyProject.Forms.FrmAbout = Nothing
