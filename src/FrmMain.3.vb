@@ -360,7 +360,7 @@ Partial Public Class FrmMain
         lnode = lid Mod 1000
         If lnode = 0 Then
             'Reorder the lessons
-            Dim exNo As Integer = TreLesson.SelectedNode.Index
+            Dim exNo As Integer = tnCurrentNode.Index
 
             Dim exercises As List(Of exercise) = roLesson.exercises
             ' The selected exercise moves down, so its sets' children now point at exNo + 1. The
@@ -445,7 +445,7 @@ Partial Public Class FrmMain
         Else
             ' This swaps the activity with the next one in the current exercise. acNo + 1 must be
             ' below sets.Count.
-            Dim acNo As Integer = TreLesson.SelectedNode.Index
+            Dim acNo As Integer = tnCurrentNode.Index
             Dim sets As List(Of mffset) = roLesson.exercises(iCurrentEx).sets
             Dim curActivity As mffset = sets(acNo + 1)
             sets(acNo + 1) = sets(acNo)

@@ -15,7 +15,7 @@ Partial Public Class FrmMain
     ' renumbers the mffset_id of every set it contains, while moving an activity changes no ids.
     If iNodeId Mod 1000 = 0 Then
 
-      Dim iCurrentLine As Integer = TreLesson.SelectedNode.Index
+      Dim iCurrentLine As Integer = tnCurrentNode.Index
 
       'First, update inner data for exercises
       Dim theData As List(Of exercise) = roLesson.exercises
@@ -97,10 +97,10 @@ Partial Public Class FrmMain
 
     Else
       'Leave set ids unchanged because it changes absolutely nothing
-      Dim iCurrentLine As Integer = TreLesson.SelectedNode.Index
+      Dim iCurrentLine As Integer = tnCurrentNode.Index
       If iCurrentLine > 0 Then
         ' iCurrentEx comes from the last node click, so this is the exercise that owns the
-        ' selected activity.
+        ' clicked activity.
         Dim theData As List(Of mffset) = roLesson.exercises(iCurrentEx).sets
         Dim theSet As mffset
         theSet = theData(iCurrentLine - 1)

@@ -115,10 +115,15 @@ Public Class LessonTests
                 ClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
                 f.BtnNodeDown.PerformClick()
                 Assert.Equal({"Listen (Copy)", "Listen", "Exercise 2"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
+                ' Up after a right-click on another node than the selected one moves the clicked node.
+                RightClickNode(f, f.TreLesson.Nodes(0).Nodes(2))
+                f.BtnNodeUp.PerformClick()
+                Assert.Equal({"Listen (Copy)", "Exercise 2", "Listen"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
+                Assert.Equal({"Listen (Copy)", "Exercise 2", "Listen"}, f.TreLesson.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
 
                 RightClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
                 f.PopExDelete.PerformClick()
-                Assert.Equal({"Listen", "Exercise 2"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
+                Assert.Equal({"Exercise 2", "Listen"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
                 Assert.Equal(2, f.TreLesson.Nodes(0).Nodes.Count)
                 Assert.Equal("0", CStr(Lesson(f).exercises(0).id))
             End Sub)
