@@ -439,6 +439,16 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
+    ''' Shows the page a tab control selected after a removal: Mono leaves it hidden, and selecting
+    ''' the "+ Add" page first makes it show.
+    ''' </summary>
+    Private Sub ShowSelectedTab(tabItems As TabControl, tpAdd As TabPage)
+        Dim tpNext As TabPage = tabItems.SelectedTab
+        tabItems.SelectedTab = tpAdd
+        tabItems.SelectedTab = tpNext
+    End Sub
+
+    ''' <summary>
     ''' Prepares FrmQuestion for a "Question", a "Match" or a "Choice": a choice has the Correct
     ''' check box where the others have their answer box.
     ''' </summary>

@@ -288,11 +288,7 @@ Partial Public Class FrmMain
             End If
         Next
         TabImages.TabPages.Remove(TabImages.SelectedTab)
-        ' Mono leaves hidden the page it selects after a removal: selecting the "+ Add" page first
-        ' makes it show.
-        Tb = TabImages.SelectedTab
-        TabImages.SelectedTab = PagImageAdd
-        TabImages.SelectedTab = Tb
+        ShowSelectedTab(TabImages, PagImageAdd)
         ' Renumbers the remaining tabs and rebuilds every marker to match the new numbers.
         ImagesUpdateTabs()
     End Sub
@@ -653,11 +649,7 @@ Partial Public Class FrmMain
         If TabSubtitles.SelectedIndex = TabSubtitles.TabCount Then Exit Sub
 
         TabSubtitles.TabPages.Remove(TabSubtitles.SelectedTab)
-        ' Mono leaves hidden the page it selects after a removal: selecting the "+ Add" page first
-        ' makes it show.
-        Dim tpNext As TabPage = TabSubtitles.SelectedTab
-        TabSubtitles.SelectedTab = PagStubitleAdd
-        TabSubtitles.SelectedTab = tpNext
+        ShowSelectedTab(TabSubtitles, PagStubitleAdd)
         SubtitlesUpdateTabs()
     End Sub
 #End Region

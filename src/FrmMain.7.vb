@@ -380,11 +380,7 @@ Partial Public Class FrmMain
                 End If
             Next
             TabBookmarks.TabPages.Remove(TabBookmarks.SelectedTab)
-            ' Mono leaves hidden the page it selects after a removal: selecting the "+ Add" page
-            ' first makes it show.
-            tp = TabBookmarks.SelectedTab
-            TabBookmarks.SelectedTab = PagBookmarkAdd
-            TabBookmarks.SelectedTab = tp
+            ShowSelectedTab(TabBookmarks, PagBookmarkAdd)
             ' After removal, the remaining tabs are renumbered 1 to n and their icons are rebuilt
             ' to match.
             BookmarksUpdateTabs()
