@@ -461,24 +461,26 @@ Partial Public Class FrmMain
         If dlgFileOpen.ShowDialog = DialogResult.OK Then
             Try
                 If My.Computer.FileSystem.FileExists(dlgFileOpen.FileName) Then
-                    Dim rdr As New FileIO.TextFieldParser(dlgFileOpen.FileName)
-                    rdr.SetDelimiters(vbTab)
-                    'count the lines to know how many bookmarks to read
-                    nBookmarks = IO.File.ReadLines(dlgFileOpen.FileName).Count
-                    'remove previous bookmarks
-                    RemoveBookmarks()
-                    For iPos = 1 To nBookmarks
+                    Using rdr As New FileIO.TextFieldParser(dlgFileOpen.FileName)
+                        rdr.SetDelimiters(vbTab)
+                        'count the lines to know how many bookmarks to read
+                        nBookmarks = IO.File.ReadLines(dlgFileOpen.FileName).Count
                         ' Audacity label lines hold start, end and label separated by tabs. Only
                         ' the start (field 0) and the label (field 2) are used, and the end is
-                        ' dropped.
-                        Dim aFields = rdr.ReadLine().Split(vbTab)
-                        Dim xTab As XTabBookmark = BookmarksCreateTab(TabBookmarks.TabCount, ConvertAudacityToTimeSpan(aFields(0)))
-                        xTab.TxtBookmarkName.Text = aFields(2)
-                        ' Each new tab takes focus in turn, so the last imported bookmark ends up
-                        ' focused and held in xLastBookmark.
-                        xTab.TxtBookmarkName.Focus()
-                        xLastBookmark = xTab
-                    Next
+                        ' dropped. Every line is read before the previous bookmarks are removed,
+                        ' so a line that is not a label leaves them as they were.
+                        Dim aLabels = Enumerable.Range(1, nBookmarks).Select(Function(i) rdr.ReadLine().Split(vbTab)).Select(Function(a) (ConvertAudacityToTimeSpan(a(0)), a(2))).ToArray()
+                        'remove previous bookmarks
+                        RemoveBookmarks()
+                        For iPos = 1 To nBookmarks
+                            Dim xTab As XTabBookmark = BookmarksCreateTab(TabBookmarks.TabCount, aLabels(iPos - 1).Item1)
+                            xTab.TxtBookmarkName.Text = aLabels(iPos - 1).Item2
+                            ' Each new tab takes focus in turn, so the last imported bookmark ends up
+                            ' focused and held in xLastBookmark.
+                            xTab.TxtBookmarkName.Focus()
+                            xLastBookmark = xTab
+                        Next
+                    End Using
                 End If
             Catch ex As Exception
                 MsgBox(Localize("extNotSupportedText", "Sorry, this file format is not supported..."), MsgBoxStyle.Critical, Localize("extNotSupportedTitle", "Error"))

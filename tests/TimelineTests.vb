@@ -139,15 +139,18 @@ Public Class TimelineTests
     End Sub
 
     <Fact>
-    Public Sub ALabelFileInAnotherFormatGivesItsMessage()
+    Public Sub ALabelFileInAnotherFormatGivesItsMessageAndLeavesTheBookmarks()
         Dim sNotLabels As String = Path.Combine(TestMedia.Folder, "notes.txt")
         File.WriteAllText(sNotLabels, "These are notes, not labels." & vbLf)
         Ui.Run(
             Sub()
                 Dim f As FrmMain = OpenWithPanel(Function(m) m.MnuContentBookmarks)
+                Ui.ClickLastTab(f.TabBookmarks)
+                Item(Of XTabBookmark)(f.TabBookmarks, 0).TxtBookmarkName.Text = "Kept"
                 Ui.Answer(sNotLabels, "OK")
                 f.BtnImportBks.PerformClick()
                 Assert.Contains("Sorry, this file format is not supported...", Ui.Messages)
+                Assert.Equal("Kept", Item(Of XTabBookmark)(f.TabBookmarks, 0).TxtBookmarkName.Text)
             End Sub)
     End Sub
 
