@@ -87,19 +87,20 @@ Partial Public Class FrmMain
             ' Cancelling returns before RemoveSubtitles, so the current subtitles stay untouched.
             Exit Sub
         End If
+        ' The timecode line is expected as "start --> end" split on single spaces, so element 0
+        ' is the start, element 1 the arrow and element 2 the end. Any other spacing shifts the
+        ' elements, and the conversion then gets the wrong piece. Every timecode is read before
+        ' the current subtitles are removed, so one that does not convert leaves them as they were.
+        Dim aTimes = lEntries.Select(Function(o) o.timecode.Split(" "c)).Select(Function(a) (ConvertSRTToTimeSpan(a(0)), ConvertSRTToTimeSpan(a(2)))).ToArray()
         RemoveSubtitles()
         ' With no entries this becomes a ReDim to -1, which gives a zero-length array, and the
         ' loop below adds nothing.
         ReDim Preserve aSubtitle(lEntries.Count - 1)
         For iPos = 0 To lEntries.Count - 1
-            ' The timecode line is expected as "start --> end" split on single spaces, so element
-            ' 0 is the start, element 1 the arrow and element 2 the end. Any other spacing shifts
-            ' the elements, and the conversion then gets the wrong piece.
-            Dim aTimes() As String = lEntries(iPos).timecode.Split(" "c)
             Dim oSubtitle As New mffsubtitle With {
                 .id = CStr(iPos),
-                .timeshow = ConvertSRTToTimeSpan(aTimes(0)),
-                .timehide = ConvertSRTToTimeSpan(aTimes(2)),
+                .timeshow = aTimes(iPos).Item1,
+                .timehide = aTimes(iPos).Item2,
                 .text = lEntries(iPos).subtitle
             }
             aSubtitle(iPos) = oSubtitle
