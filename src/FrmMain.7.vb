@@ -194,7 +194,9 @@ Partial Public Class FrmMain
                 .Tag = (iPos + 1).ToString
                 .ReadOnly = True
                 .BackColor = Color.AliceBlue
+                .Cursor = Cursors.Hand
             End With
+            AddHandler txt.MouseClick, AddressOf SubtitlesClicked
             Dim tp As TabPage = TabSubtitles.TabPages(iPos)
             For jPos = 0 To tp.Controls.Count - 1
                 Dim oItem As Control = tp.Controls(jPos)
@@ -261,8 +263,8 @@ Partial Public Class FrmMain
         Dim txt As New TextBox With {
             .Name = "xSubTxt" & xSubtitleTab.Text,
             .Tag = xSubtitleTab.Text,
-            .Width = GetXposFromTime(tsEnd) - GetXposFromTime(tsStart),
-            .Location = New Point(GetXposFromTime(tsStart) + 40, ciSubYPos + 7),
+            .Width = GetXposFromTime(newTab.TimeHide) - GetXposFromTime(tsStart),
+            .Location = New Point(GetXposFromTime(tsStart) + 40 - PnlMediaR.HorizontalScroll.Value, ciSubYPos + 7),
             .Text = "...",
             .BackColor = Color.AliceBlue,
             .ReadOnly = True,
