@@ -175,16 +175,17 @@ Partial Public Class FrmMain
                 .SizeMode = PictureBoxSizeMode.AutoSize,
                 .Size = PicSub.Size,
                 .Tag = (iPos + 1).ToString,
-                .Image = CType(PicSub.Image.Clone, Image)
+                .Image = CType(PicSub.Image.Clone, Image),
+                .Cursor = Cursors.Hand
             }
             With pic
                 'draw sub number
-                Dim gPic = gImage.FromImage(.Image)
-                Dim mFont1 As New Font("Segoe UI", 8, FontStyle.Bold)
-                Dim mPoint1 As PointF = gPic.MeasureString(.Tag, mFont1)
-                ' This centres the number at (icon width - text width) / 2, for example (24 - 10)
-                ' / 2 = 7.
-                gPic.DrawString(.Tag, mFont1, New SolidBrush(cTagsColor), (.Width - mPoint1.X) / 2, -2)
+                Using gPic = gImage.FromImage(.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+                    Dim mPoint1 As PointF = gPic.MeasureString(.Tag, mFont1)
+                    ' This centres the number at (icon width - text width) / 2, for example (24 - 10)
+                    ' / 2 = 7.
+                    gPic.DrawString(.Tag, mFont1, brTag, (.Width - mPoint1.X) / 2, -2)
+                End Using
                 AddHandler pic.MouseClick, AddressOf SubtitlesClicked
             End With
             'sub text
@@ -251,10 +252,10 @@ Partial Public Class FrmMain
             .Image = CType(PicSub.Image.Clone, Image),
             .BackColor = Color.Transparent
         }
-        Dim gPic = gImage.FromImage(pic.Image)
-        Dim mFont1 As New Font("Segoe UI", 8, FontStyle.Bold)
-        Dim mPoint1 As PointF = gPic.MeasureString(xSubtitleTab.Text, mFont1)
-        gPic.DrawString(xSubtitleTab.Text, mFont1, New SolidBrush(cTagsColor), (pic.Width - mPoint1.X) / 2, +CSng(-1))
+        Using gPic = gImage.FromImage(pic.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+            Dim mPoint1 As PointF = gPic.MeasureString(xSubtitleTab.Text, mFont1)
+            gPic.DrawString(xSubtitleTab.Text, mFont1, brTag, (pic.Width - mPoint1.X) / 2, +CSng(-1))
+        End Using
         pic.Location = New Point(GetXposFromTime(tsStart) + 40 - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, ciSubYPos)
         pic.Cursor = Cursors.Hand
         AddHandler pic.MouseClick, AddressOf SubtitlesClicked
@@ -436,10 +437,10 @@ Partial Public Class FrmMain
             }
             With pic
                 'draw bookmark number
-                Dim gPic = gImage.FromImage(.Image)
-                Dim mFont1 As New Font("Segoe UI", 8, FontStyle.Bold)
-                Dim mPoint1 As PointF = gPic.MeasureString(.Tag, mFont1)
-                gPic.DrawString(.Tag, mFont1, New SolidBrush(cTagsColor), (.Width - mPoint1.X) / 2, +CSng(1))
+                Using gPic = gImage.FromImage(.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+                    Dim mPoint1 As PointF = gPic.MeasureString(.Tag, mFont1)
+                    gPic.DrawString(.Tag, mFont1, brTag, (.Width - mPoint1.X) / 2, +CSng(1))
+                End Using
             End With
             Dim tp As TabPage = TabBookmarks.TabPages(iPos)
             For jPos As Integer = 0 To tp.Controls.Count - 1
@@ -515,11 +516,11 @@ Partial Public Class FrmMain
             .Image = CType(PicBk.Image.Clone, Image),
             .Cursor = Cursors.Hand
         }
-        Dim gPic = gImage.FromImage(pic.Image)
-        gPic.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
-        Dim mFont1 As New Font("Segoe UI", 8, FontStyle.Bold)
-        Dim mPoint1 As PointF = gPic.MeasureString(xBookmarkTab.Text, mFont1)
-        gPic.DrawString(xBookmarkTab.Text, mFont1, New SolidBrush(cTagsColor), (pic.Width - mPoint1.X) / 2, +CSng(1))
+        Using gPic = gImage.FromImage(pic.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+            gPic.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
+            Dim mPoint1 As PointF = gPic.MeasureString(xBookmarkTab.Text, mFont1)
+            gPic.DrawString(xBookmarkTab.Text, mFont1, brTag, (pic.Width - mPoint1.X) / 2, +CSng(1))
+        End Using
         pic.Location = New Point(GetXposFromTime(tsPos) + 40 - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, 40)
         AddHandler pic.MouseClick, AddressOf BookmarksClicked
         PnlMediaR.Controls.Add(pic)
