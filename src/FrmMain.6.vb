@@ -125,9 +125,9 @@ Partial Public Class FrmMain
                 ' Int() truncates, so 10.5 pt becomes 11 and 9.5 pt becomes 8. Going below 1 pt
                 ' gives a size the Font constructor rejects, and the Catch leaves the font
                 ' unchanged.
-                Try : RtfInstructions.SelectionFont = New Font(RtfInstructions.SelectionFont.FontFamily, Int(RtfInstructions.SelectionFont.SizeInPoints + 1)) : Catch ex As Exception : End Try
+                Try : RtfInstructions.SelectionFont = New Font(RtfInstructions.SelectionFont.FontFamily, Int(RtfInstructions.SelectionFont.SizeInPoints + 1), RtfInstructions.SelectionFont.Style) : Catch ex As Exception : End Try
             Case 1
-                Try : RtfInstructions.SelectionFont = New Font(RtfInstructions.SelectionFont.FontFamily, Int(RtfInstructions.SelectionFont.SizeInPoints - 1)) : Catch ex As Exception : End Try
+                Try : RtfInstructions.SelectionFont = New Font(RtfInstructions.SelectionFont.FontFamily, Int(RtfInstructions.SelectionFont.SizeInPoints - 1), RtfInstructions.SelectionFont.Style) : Catch ex As Exception : End Try
         End Select
         RtfInstructions.Focus()
     End Sub

@@ -29,6 +29,7 @@ Public Class InstructionsTests
                 f.BtnRtfSizePlus.PerformClick()
                 rtb.Select(0, 5)
                 Assert.Equal(Int(fSize + 1), rtb.SelectionFont.SizeInPoints)
+                Assert.Equal(FontStyle.Italic Or FontStyle.Underline Or FontStyle.Strikeout, rtb.SelectionFont.Style)
                 f.BtnRtfSizeMinus.PerformClick()
                 rtb.Select(6, 4)
                 f.BtnRtfCentre.PerformClick()
