@@ -58,6 +58,9 @@ Public Class XTabImage
         End Get
         Set(ByVal Value As TimeSpan)
             _MaxValue = Value
+            ' The minute spinners count whole minutes up to the maximum: 1:05:20 shows as 65:20.
+            NumImgMnOn.Maximum = Math.Max(NumImgMnOn.Maximum, Int(Value.TotalMinutes))
+            NumImgMnOff.Maximum = NumImgMnOn.Maximum
         End Set
     End Property
 
@@ -73,13 +76,11 @@ Public Class XTabImage
     Public Property TimeHide As TimeSpan
         Get
             ' Seconds run 0 to 59 and milliseconds 0 to 999; the minute spinner keeps its default
-            ' range.
+            ' range, widened to MaxValue's minutes.
             Return New TimeSpan(0, 0, NumImgMnOff.Value, NumImgScOff.Value, NumImgMsOff.Value)
         End Get
         Set(ByVal value As TimeSpan)
-            ' Only minutes, seconds and milliseconds are copied, so hours are not kept: a span of
-            ' 1 h 05 min shows as 5 minutes.
-            NumImgMnOff.Value = value.Minutes
+            NumImgMnOff.Value = Int(value.TotalMinutes)
             NumImgScOff.Value = value.Seconds
             NumImgMsOff.Value = value.Milliseconds
         End Set
@@ -90,7 +91,7 @@ Public Class XTabImage
             Return New TimeSpan(0, 0, NumImgMnOn.Value, NumImgScOn.Value, NumImgMsOn.Value)
         End Get
         Set(ByVal value As TimeSpan)
-            NumImgMnOn.Value = value.Minutes
+            NumImgMnOn.Value = Int(value.TotalMinutes)
             NumImgScOn.Value = value.Seconds
             NumImgMsOn.Value = value.Milliseconds
         End Set
@@ -152,12 +153,12 @@ Public Class XTabImage
         ' earlier, e.g. MaxValue 2:30.000 and show 2:45.000 give show 2:29.000.
         If TimeHide > MaxValue Then
             TimeHide = MaxValue
-            NumImgMnOff.Value = MaxValue.Minutes
+            NumImgMnOff.Value = Int(MaxValue.TotalMinutes)
             NumImgScOff.Value = MaxValue.Seconds
             NumImgMsOff.Value = MaxValue.Milliseconds
             If TimeShow > MaxValue Then
                 TimeShow = MaxValue - New TimeSpan(0, 0, 1)
-                NumImgMnOn.Value = TimeShow.Minutes
+                NumImgMnOn.Value = Int(TimeShow.TotalMinutes)
                 NumImgScOn.Value = TimeShow.Seconds
                 NumImgMsOn.Value = TimeShow.Milliseconds
             End If

@@ -22,6 +22,9 @@ Public Class XTabSubtitle
         End Get
         Set(value As TimeSpan)
             _MaxValue = value
+            ' The minute fields count whole minutes up to the maximum: 1:05:20 shows as 65:20.
+            NumSubMnOn.Maximum = Math.Max(NumSubMnOn.Maximum, Int(value.TotalMinutes))
+            NumSubMnOff.Maximum = NumSubMnOn.Maximum
         End Set
     End Property
     Private _RaiseEvents As Boolean
@@ -67,9 +70,7 @@ Public Class XTabSubtitle
             Return New TimeSpan(0, 0, Convert.ToInt32(NumSubMnOff.Value), Convert.ToInt32(NumSubScOff.Value), Convert.ToInt32(NumSubMsOff.Value))
         End Get
         Set(value As TimeSpan)
-            ' Only the Minutes, Seconds and Milliseconds parts are written, so hours are dropped.
-            ' A minute part above 30 throws, because Maximum is 30.
-            NumSubMnOff.Value = value.Minutes
+            NumSubMnOff.Value = Int(value.TotalMinutes)
             NumSubScOff.Value = value.Seconds
             NumSubMsOff.Value = value.Milliseconds
         End Set
@@ -80,7 +81,7 @@ Public Class XTabSubtitle
         End Get
         Set(value As TimeSpan)
 
-            NumSubMnOn.Value = value.Minutes
+            NumSubMnOn.Value = Int(value.TotalMinutes)
             NumSubScOn.Value = value.Seconds
             NumSubMsOn.Value = value.Milliseconds
 
@@ -97,7 +98,7 @@ Public Class XTabSubtitle
         Me.TimeHide = New TimeSpan(0, 0, Convert.ToInt32(NumSubMnOff.Value), Convert.ToInt32(NumSubScOff.Value), Convert.ToInt32(NumSubMsOff.Value))
         If Me.TimeHide > Me.MaxValue Then
             Me.TimeHide = Me.MaxValue
-            NumSubMnOff.Value = Me.MaxValue.Minutes
+            NumSubMnOff.Value = Int(Me.MaxValue.TotalMinutes)
             NumSubScOff.Value = Me.MaxValue.Seconds
             NumSubMsOff.Value = Me.MaxValue.Milliseconds
             If Me.TimeShow > Me.MaxValue Then
@@ -105,7 +106,7 @@ Public Class XTabSubtitle
                 ' 2:29.000. MaxValue must be at least one second, because the spinners' Minimum of
                 ' 0 rejects negative parts.
                 Me.TimeShow = Me.MaxValue - New TimeSpan(0, 0, 1)
-                NumSubMnOn.Value = Me.TimeShow.Minutes
+                NumSubMnOn.Value = Int(Me.TimeShow.TotalMinutes)
                 NumSubScOn.Value = Me.TimeShow.Seconds
                 NumSubMsOn.Value = Me.TimeShow.Milliseconds
             End If

@@ -40,6 +40,10 @@ Public Class TimelineTests
                 xFirst.NumBookmarkSc.Value = 5
                 Dim picFirst As Control = f.PnlMediaR.Controls("xBkPic1")
                 Assert.Equal(40 + 50 - picFirst.Width \ 2, picFirst.Left)
+                ' Past the track's end, the time is held at the end, and so is its marker.
+                xFirst.NumBookmarkSc.Value = 25
+                Assert.Equal(TimeSpan.FromSeconds(20), xFirst.Time)
+                Assert.Equal(40 + 200 - picFirst.Width \ 2, picFirst.Left)
                 Ui.Click(f.PicGraphe, 40 + 80, 100)
                 Assert.Equal(TimeSpan.FromSeconds(8), xFirst.Time)
                 Ui.ClickLastTab(f.TabBookmarks)
@@ -135,6 +139,16 @@ Public Class TimelineTests
                 Assert.Equal(New TimeSpan(0, 0, 0, 12, 125), Item(Of XTabBookmark)(f.TabBookmarks, 2).Time)
                 Assert.NotNull(f.PnlMediaR.Controls("xBkPic3"))
                 Assert.Null(f.PnlMediaR.Controls("xBkPic4"))
+
+                ' On a track of over an hour, labels past half an hour and past the hour keep their time.
+                MediaTests.OpenTrack(f, f.MnuContentFileVideo, TestMedia.Ffmpeg("hour.mp4", "-f lavfi -i testsrc=duration=3700:size=32x32:rate=1 -pix_fmt yuv420p"))
+                OpenPanel(f, f.MnuContentBookmarks)
+                File.WriteAllText(sLabels, "2400.500000" & vbTab & "2400.500000" & vbTab & "Half" & vbLf & "3630.250000" & vbTab & "3630.250000" & vbTab & "Hour" & vbLf)
+                Ui.Answer(sLabels)
+                f.BtnImportBks.PerformClick()
+                Assert.Equal(3, f.TabBookmarks.TabCount)
+                Assert.Equal(New TimeSpan(0, 0, 40, 0, 500), Item(Of XTabBookmark)(f.TabBookmarks, 0).Time)
+                Assert.Equal(New TimeSpan(0, 1, 0, 30, 250), Item(Of XTabBookmark)(f.TabBookmarks, 1).Time)
             End Sub)
     End Sub
 
