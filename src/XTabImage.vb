@@ -124,6 +124,7 @@ Public Class XTabImage
                     If RaiseEvents Then RaiseEvent ImageChanged(sImage)
                 End If
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -176,6 +177,7 @@ Public Class XTabImage
         If TxtImageName.Text = "" Then
             LblImageFullName.Text = ""
             TxtImageName.Text = ""
+            If PicImage.Image IsNot Nothing Then PicImage.Image.Dispose()
             PicImage.Image = Nothing
             Exit Sub
         End If
@@ -190,7 +192,10 @@ Public Class XTabImage
 
     Private Sub DrawImage(ByVal sFile As String)
 
+        ' The picture shown before is released, and with it its file.
+        Dim imgBefore As Image = PicImage.Image
         PicImage.Image = Image.FromFile(Fullname)
+        If imgBefore IsNot Nothing Then imgBefore.Dispose()
         Dim sizeImage As Size = PicImage.Image.Size
         Dim sizeClient As Size = PicImage.ClientSize
         ' Images larger both ways are zoomed to fit, wider-only ones are centered, and smaller
