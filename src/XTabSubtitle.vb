@@ -97,6 +97,8 @@ Public Class XTabSubtitle
         Me.TimeShow = New TimeSpan(0, 0, Convert.ToInt32(NumSubMnOn.Value), Convert.ToInt32(NumSubScOn.Value), Convert.ToInt32(NumSubMsOn.Value))
         Me.TimeHide = New TimeSpan(0, 0, Convert.ToInt32(NumSubMnOff.Value), Convert.ToInt32(NumSubScOff.Value), Convert.ToInt32(NumSubMsOff.Value))
         If Me.TimeHide > Me.MaxValue Then
+            Dim bRaiseEvents As Boolean = Me.RaiseEvents
+            Me.RaiseEvents = False
             Me.TimeHide = Me.MaxValue
             NumSubMnOff.Value = Int(Me.MaxValue.TotalMinutes)
             NumSubScOff.Value = Me.MaxValue.Seconds
@@ -110,6 +112,7 @@ Public Class XTabSubtitle
                 NumSubScOn.Value = Me.TimeShow.Seconds
                 NumSubMsOn.Value = Me.TimeShow.Milliseconds
             End If
+            Me.RaiseEvents = bRaiseEvents
         End If
         If Me.RaiseEvents Then
             RaiseEvent TimeChanged(Me.TimeShow, Me.TimeHide)
