@@ -600,6 +600,7 @@ Partial Public Class FrmMain
                     RtfInstructions.SelectionBackColor = dlg.Color
                 End If
         End Select
+        dlg.Dispose()
         RtfInstructions.Focus()
     End Sub
 
