@@ -284,6 +284,7 @@ Partial Public Class FrmMain
                 aC = PnlMediaR.Controls(iPos)
                 If aC.Name = sCheck1 Or aC.Name = sCheck2 Then
                     PnlMediaR.Controls.Remove(aC)
+                    aC.Dispose()
                 End If
             End If
         Next
@@ -387,7 +388,7 @@ Partial Public Class FrmMain
             Dim MyControl As Control = PnlMediaR.Controls(iPos)
             ' Contains matches every numbered marker, so all of them are removed before being
             ' rebuilt from the tabs.
-            If MyControl.Name.Contains("xImgPic") Or MyControl.Name.Contains("xImgTxt") Then PnlMediaR.Controls.Remove(MyControl)
+            If MyControl.Name.Contains("xImgPic") Or MyControl.Name.Contains("xImgTxt") Then PnlMediaR.Controls.Remove(MyControl) : MyControl.Dispose()
         Next
         For iPos = 0 To TotalTabs - 2
             Dim PB As New PictureBox
@@ -404,7 +405,11 @@ Partial Public Class FrmMain
                 Dim StringSize As PointF = g.MeasureString(.Tag, font__1) ' find size of text string
                 ' Centres the number horizontally on the marker. The -2 offset lifts the text by
                 ' two pixels.
-                g.DrawString(.Tag, font__1, New SolidBrush(cTagsColor), (.Width - StringSize.X) / 2, -2)
+                Dim brTag As New SolidBrush(cTagsColor)
+                g.DrawString(.Tag, font__1, brTag, (.Width - StringSize.X) / 2, -2)
+                brTag.Dispose()
+                font__1.Dispose()
+                g.Dispose()
                 AddHandler .MouseClick, AddressOf ImagesClicked
             End With
             Dim sText As New TextBox
@@ -483,7 +488,11 @@ Partial Public Class FrmMain
         Dim g As Graphics = Graphics.FromImage(PB.Image)  ' Image needs to be an object
         Dim font__1 As Font = New Font("Segoe UI", 8.0F, FontStyle.Bold)
         Dim StringSize As PointF = g.MeasureString(Tb.Text, font__1) ' find size of text string
-        g.DrawString(Tb.Text, font__1, New SolidBrush(cTagsColor), (PB.Width - StringSize.X) / 2, -2)
+        Dim brTag As New SolidBrush(cTagsColor)
+        g.DrawString(Tb.Text, font__1, brTag, (PB.Width - StringSize.X) / 2, -2)
+        brTag.Dispose()
+        font__1.Dispose()
+        g.Dispose()
         PB.Location = New Point(GetXposFromTime(tsStart) + 40 - Me.PnlMediaR.HorizontalScroll.Value - PB.Width / 2, ciImgYPos)
         PB.Cursor = Cursors.Hand
         AddHandler PB.MouseClick, AddressOf ImagesClicked
@@ -492,7 +501,7 @@ Partial Public Class FrmMain
         Dim TB1 As New TextBox With {
             .Name = "xImgTxt" & Tb.Text,
             .Tag = Tb.Text,
-            .Location = New Point(GetXposFromTime(tsStart) + 40, 212),
+            .Location = New Point(GetXposFromTime(tsStart) - Me.PnlMediaR.HorizontalScroll.Value + 40, 212),
             .Width = GetXposFromTime(tsEnd) - GetXposFromTime(tsStart),
             .BackColor = Color.LavenderBlush,
             .Cursor = Cursors.Hand,
