@@ -236,6 +236,8 @@ Partial Public Class FrmMain
 
                     ' if the name is invalid
                     If sMfxName = "" Or LCase(sMfxName) = "example.mfx" Or Not File.Exists(Path.Combine(sTargetDir, sMfxName)) OrElse Not IsPathInsideFolder(Path.Combine(sTargetDir, sMfxName), sTargetDir) Then
+                        ' The named file is not used: without another .mfx in the folder, none is.
+                        sMfxName = ""
                         sMfxFiles = My.Computer.FileSystem.GetFiles(sTargetDir, FileIO.SearchOption.SearchTopLevelOnly, New String() {"*.mfx"})
                         ' sFile is reused as the loop variable, so the message titles below show
                         ' the MFX name once this loop has run.

@@ -321,7 +321,9 @@ Partial Public Class FrmMain
                 Dim doc As New HtmlDocument
                 doc.Load(Path.Combine(sReadFolder, "content.html"))
                 Dim nodesimages As HtmlNodeCollection = doc.DocumentNode.SelectNodes("//img")
-                If nodesimages.Count > 0 Then
+                ' SelectNodes gives Nothing for a page without img tags. The names are read only
+                ' when there are as many img tags as Image nodes, as aImage is sized by the nodes.
+                If nodesimages IsNot Nothing AndAlso nodesimages.Count = nodes.Count Then
                     Dim i As Integer = 0
                     For Each link As HtmlNode In nodesimages
                         Dim sFileName As String = link.GetAttributeValue("src", "")

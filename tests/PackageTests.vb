@@ -18,6 +18,12 @@ Public Class PackageTests
         Ui.Invoke(f, "MnuFileImportRENTELIO_Click", Nothing, EventArgs.Empty)
     End Sub
 
+    Private Shared Sub WriteEntry(zipPackage As ZipArchive, sName As String, sText As String)
+        Using swEntry As New StreamWriter(zipPackage.CreateEntry(sName).Open())
+            swEntry.Write(sText)
+        End Using
+    End Sub
+
     Private Shared Function Entries(sZip As String) As String()
         Using zipPackage As ZipArchive = ZipFile.OpenRead(sZip)
             Return zipPackage.Entries.Select(Function(x) x.FullName).OrderBy(Function(x) x, StringComparer.Ordinal).ToArray()
@@ -122,6 +128,12 @@ Public Class PackageTests
         Using zipBare As ZipArchive = ZipFile.Open(sNoManifest, ZipArchiveMode.Create)
             zipBare.CreateEntry("bare.mfx")
         End Using
+        ' A manifest that names an .mfx beside the package's folder, which holds no .mfx of its own.
+        Dim sElsewhere As String = Path.Combine(Folder, "elsewhere.rentelio")
+        File.Delete(sElsewhere)
+        Using zipElsewhere As ZipArchive = ZipFile.Open(sElsewhere, ZipArchiveMode.Create)
+            WriteEntry(zipElsewhere, "imsmanifest.xml", "<manifest><resources><resource href=""../shared.mfx""/></resources></manifest>")
+        End Using
         Ui.Run(
             Sub()
                 Dim f As FrmMain = Ui.Main
@@ -129,6 +141,33 @@ Public Class PackageTests
                 Assert.Contains("Sorry, this file format is not supported...", Ui.Messages)
                 Import(f, sNoManifest, "OK")
                 Assert.Contains("Critical error: IMSManifest.xml..." & Environment.NewLine & "Manifest file missing in the RENTELIO file", Ui.Messages)
+                File.WriteAllText(Path.Combine(f.sMyRentelioFolder, "Imported RENTELIO files", "shared.mfx"), "<mfx><annotation><type>shared</type></annotation></mfx>")
+                Import(f, sElsewhere, "OK")
+                Assert.DoesNotContain(Ui.Messages, Function(s) s.Contains("Unknown entry in the MFX file."))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OldContentOpensWhateverThePicturesItsPageNames()
+        ' Old content is an .xml that holds a page and its pictures in Base64: the pictures are
+        ' named after the page's img tags when there are as many of each.
+        Dim sPackage As String = Path.Combine(Folder, "old.rentelio")
+        File.Delete(sPackage)
+        Dim sPicture As String = Convert.ToBase64String(File.ReadAllBytes(TestMedia.Png("old.png", 4, 4)))
+        Dim aPages As String() = {"<p>No picture</p>", "<img src=""a.jpg""><img src=""b.jpg""><img src=""c.jpg"">", "<img src=""images/d.jpg"">"}
+        Using zipOld As ZipArchive = ZipFile.Open(sPackage, ZipArchiveMode.Create)
+            WriteEntry(zipOld, "imsmanifest.xml", "<manifest><resources><resource href=""old.mfx""/></resources></manifest>")
+            WriteEntry(zipOld, "old.mfx", "<mfx>" & String.Concat(aPages.Select(Function(s, i) "<annotation><type>html</type><filename>" & i & "/content.xml</filename></annotation>")) & "</mfx>")
+            For i As Integer = 0 To aPages.Length - 1
+                WriteEntry(zipOld, i & "/content.xml", "<content><Html>" & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(aPages(i))) & "</Html><Image>" & sPicture & "</Image></content>")
+            Next
+        End Using
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                Import(f, sPackage, "No", "No", "No")
+                Assert.Equal(3, Ui.Messages.Where(Function(s) s = "Old content found. Do you want to see the content?").Count())
+                Assert.True(File.Exists(Path.Combine(f.sMyRentelioFolder, "Imported RENTELIO files", "old", "2", "d.jpg")))
             End Sub)
     End Sub
 End Class
