@@ -150,13 +150,15 @@ Partial Public Class FrmMain
                     Dim lTemp As Long = 0L
                     ' LibVLC reports no positive duration until the media has been parsed, and
                     ' playing starts the parse. This loop spins until a positive value appears,
-                    ' and the player is stopped right after; a media that ends or fails first
-                    ' goes to the message below.
-                    Do While lTemp <= 0
+                    ' for 5 seconds at most, and the player is stopped right after; a media that
+                    ' ends or fails first, or has no duration by then, goes to the message below.
+                    Dim dGiveUp As Date = Date.Now.AddSeconds(5)
+                    Do While lTemp <= 0 And Date.Now < dGiveUp
                         lTemp = mPlayer.Media.Duration
                         If mPlayer.State = VLCState.Ended Or mPlayer.State = VLCState.Error Then Throw New InvalidDataException(sMediaFile)
                     Loop
                     mPlayer.Stop()
+                    If lTemp <= 0 Then Throw New InvalidDataException(sMediaFile)
                     tMediaDuration = TimeSpan.FromMilliseconds(lTemp)
                     LblMediaDuration.Text = tMediaDuration.ToString(csTime)
                     ' The duration is rounded to whole seconds here and rebuilt from them below,

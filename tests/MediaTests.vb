@@ -124,12 +124,17 @@ Public Class MediaTests
         File.Copy(TestMedia.Wav("voice.wav", 1), sWma, True)
         Dim sMp4 As String = Path.Combine(TestMedia.Folder, "broken.mp4")
         File.WriteAllText(sMp4, "This is not a video.")
+        ' A bare MPEG-1 stream plays, but LibVLC finds no duration in it.
+        Dim sMpg As String = TestMedia.Ffmpeg("lengthless.mpg", "-f lavfi -i testsrc=duration=40:size=160x120:rate=25 -f mpeg1video")
         Ui.Run(
             Sub()
                 Dim f As FrmMain = Ui.Main
                 OpenTrack(f, f.MnuContentFileAudio, sWma)
                 OpenTrack(f, f.MnuContentFileVideo, sMp4)
-                Assert.Equal(2, Ui.Messages.Where(Function(s) s = "Impossible to get the media duration...").Count())
+                Dim dStart As Date = Date.Now
+                OpenTrack(f, f.MnuContentFileVideo, sMpg)
+                Assert.True(Date.Now - dStart < TimeSpan.FromSeconds(20))
+                Assert.Equal(3, Ui.Messages.Where(Function(s) s = "Impossible to get the media duration...").Count())
             End Sub)
     End Sub
 
