@@ -277,8 +277,6 @@ Partial Public Class FrmMain
 
     Private Sub MnuFileOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuFileOpen.Click
 
-        ' Data is reset before the dialog, so cancelling still leaves an empty project.
-        ResetDatas()
         CheckFolders()
 
         Dim OpenFile = New OpenFileDialog With {
@@ -288,7 +286,9 @@ Partial Public Class FrmMain
             .InitialDirectory = sMyRentelioFolder
         }
 
+        ' The project is emptied only once a file is chosen: cancelling keeps it.
         If OpenFile.ShowDialog = DialogResult.OK Then
+            ResetDatas()
             sProjectFullName = OpenFile.FileName
             If bDebugMode Then LblDebug.Text = sProjectFullName
 

@@ -105,6 +105,9 @@ Public Class ProjectTests
                 Assert.Equal("Study RENTELIO Editor - trip", f.Text)
                 AssertProject(f)
                 Assert.True(f.ChkInstClose.Checked)
+                Ui.Answer("Cancel")
+                f.MnuFileOpen.PerformClick()
+                AssertProject(f)
 
                 Ui.Answer("OK", "OK")
                 f.MnuFileSave.PerformClick()
