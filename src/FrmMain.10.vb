@@ -409,10 +409,11 @@ Partial Public Class FrmMain
                     xt = SubtitlesCreateTab(nSubtitles + 1, XmlConvert.ToTimeSpan(annotation.starttime), XmlConvert.ToTimeSpan(annotation.starttime) + XmlConvert.ToTimeSpan(annotation.period))
                     ' A RichTextBox is used to turn the stored RTF into plain text. Invalid RTF
                     ' throws here.
-                    Dim rcTmp As New RichTextBox With {
+                    Using rcTmp As New RichTextBox With {
                         .Rtf = annotation.rtftext
                     }
-                    xt.TxtSubtitle.Text = rcTmp.Text
+                        xt.TxtSubtitle.Text = rcTmp.Text
+                    End Using
 
                     nSubtitles += 1
 

@@ -368,7 +368,8 @@ Partial Public Class FrmMain
         Thread.CurrentThread.CurrentUICulture = TheCulture
         ' File-based resources are read from the "locale" folder next to the executable. They are
         ' looked up by culture with parent fallback, so a regional file can rely on its
-        ' neutral-language file.
+        ' neutral-language file. The previous manager lets go of the files it has open.
+        _resourceManager?.ReleaseAllResources()
         _resourceManager = ResourceManager.CreateFileBasedResourceManager(csResourceName, Path.Combine(Application.StartupPath, "locale"), Nothing)
     End Sub
 

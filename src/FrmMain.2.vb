@@ -145,7 +145,7 @@ Partial Public Class FrmMain
                     fs.Close()
                     Dim Info As New ZipObject With {
                         .created = roLesson.created_at,
-                        .downloaded = String.Format(Now(), csTime)
+                        .downloaded = Now().ToString(csTimeLong)
                     }
                     Dim jsoninfo As String = JsonConvert.SerializeObject(Info)
                     fs = My.Computer.FileSystem.OpenTextFileWriter(Path.Combine(MFFfolder, "info.txt"), False)
@@ -392,8 +392,8 @@ Partial Public Class FrmMain
                 .id = "1",
                 .name = Localize("treRootName", "Lesson Name"),
                 .description = "",
-                .created_at = String.Format(Now(), csTime),
-                .updated_at = String.Format(Now(), csTime),
+                .created_at = Now().ToString(csTimeLong),
+                .updated_at = Now().ToString(csTimeLong),
                 .publisher_id = "999",
                 .user_id = "999",
                 .notes = "",
@@ -617,8 +617,8 @@ Partial Public Class FrmMain
             .voiceinsert = "0",
             .startplayerstate = "0",
             .stopplayerstate = "0",
-            .created_at = String.Format(Now(), csTime),
-            .updated_at = String.Format(Now(), csTime),
+            .created_at = Now().ToString(csTimeLong),
+            .updated_at = Now().ToString(csTimeLong),
             .endbookmark = "0",
             .disablesubtitles = "0",
             .sets = New List(Of mffset)

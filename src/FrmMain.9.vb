@@ -125,9 +125,10 @@ Partial Public Class FrmMain
     Private Sub ClearGraphePanel()
         TxtMediaFilename.Text = ""
         LblMediaDuration.Text = ""
-        Dim g As Graphics = Graphics.FromImage(bmp)
-        ' Clears to the panel colour so the waveform area looks empty. bmp must already exist.
-        g.Clear(PnlMediaR.BackColor)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            ' Clears to the panel colour so the waveform area looks empty. bmp must already exist.
+            g.Clear(PnlMediaR.BackColor)
+        End Using
     End Sub
     Public Sub CopyImagesToFolder(ByVal sToFolder)
         ' Only the first iImagesToInclude entries of aIncludedImages are copied.
@@ -482,7 +483,7 @@ Partial Public Class FrmMain
                         sMsg = Localize("imgMissing1", "1 image is missing") & Environment.NewLine
                         sMsg = sMsg & "- " & aMissingImages(0) & Environment.NewLine
                     Else
-                        sMsg = aMissingImages.Count.ToString & " " & Localize("imgMissing2", "0 images are missing:") & Environment.NewLine
+                        sMsg = aMissingImages.Count.ToString & " " & Localize("imgMissing2", "images are missing:") & Environment.NewLine
                         For ll = 0 To aMissingImages.Count - 1
                             sMsg = sMsg & "- " & aMissingImages(ll) & Environment.NewLine
                         Next

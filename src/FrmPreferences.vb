@@ -25,6 +25,8 @@ Public Class FrmPreferences
     End Sub
 
     Private Sub BtnCancel_Click(sender As Object, e As EventArgs) Handles BtnCancel.Click
+        ' The saved graph colours go back to the main form.
+        CmbGraphColours.SelectedIndex = My.Settings.GraphColor
         Me.Close()
     End Sub
 
@@ -118,8 +120,8 @@ Public Class FrmPreferences
                 PicBackColor.BackColor = Color.LightSteelBlue
                 PicForeColor.BackColor = Color.SteelBlue
         End Select
-        ' These apply to the main form as soon as the selection changes, before Save. Cancel does
-        ' not restore them.
+        ' These apply to the main form as soon as the selection changes, before Save. Cancel
+        ' restores the saved ones.
         FrmMain.cBackColour = PicBackColor.BackColor
         FrmMain.cForeColour = PicForeColor.BackColor
     End Sub
