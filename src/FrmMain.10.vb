@@ -150,13 +150,15 @@ Partial Public Class FrmMain
                     Dim lTemp As Long = 0L
                     ' LibVLC reports no positive duration until the media has been parsed, and
                     ' playing starts the parse. This loop spins until a positive value appears,
-                    ' and the player is stopped right after; a media that ends or fails first
-                    ' goes to the message below.
-                    Do While lTemp <= 0
+                    ' for 5 seconds at most, and the player is stopped right after; a media that
+                    ' ends or fails first, or has no duration by then, goes to the message below.
+                    Dim dGiveUp As Date = Date.Now.AddSeconds(5)
+                    Do While lTemp <= 0 And Date.Now < dGiveUp
                         lTemp = mPlayer.Media.Duration
                         If mPlayer.State = VLCState.Ended Or mPlayer.State = VLCState.Error Then Throw New InvalidDataException(sMediaFile)
                     Loop
                     mPlayer.Stop()
+                    If lTemp <= 0 Then Throw New InvalidDataException(sMediaFile)
                     tMediaDuration = TimeSpan.FromMilliseconds(lTemp)
                     LblMediaDuration.Text = tMediaDuration.ToString(csTime)
                     ' The duration is rounded to whole seconds here and rebuilt from them below,
@@ -236,6 +238,8 @@ Partial Public Class FrmMain
 
                     ' if the name is invalid
                     If sMfxName = "" Or LCase(sMfxName) = "example.mfx" Or Not File.Exists(Path.Combine(sTargetDir, sMfxName)) OrElse Not IsPathInsideFolder(Path.Combine(sTargetDir, sMfxName), sTargetDir) Then
+                        ' The named file is not used: without another .mfx in the folder, none is.
+                        sMfxName = ""
                         sMfxFiles = My.Computer.FileSystem.GetFiles(sTargetDir, FileIO.SearchOption.SearchTopLevelOnly, New String() {"*.mfx"})
                         ' sFile is reused as the loop variable, so the message titles below show
                         ' the MFX name once this loop has run.
@@ -405,10 +409,11 @@ Partial Public Class FrmMain
                     xt = SubtitlesCreateTab(nSubtitles + 1, XmlConvert.ToTimeSpan(annotation.starttime), XmlConvert.ToTimeSpan(annotation.starttime) + XmlConvert.ToTimeSpan(annotation.period))
                     ' A RichTextBox is used to turn the stored RTF into plain text. Invalid RTF
                     ' throws here.
-                    Dim rcTmp As New RichTextBox With {
+                    Using rcTmp As New RichTextBox With {
                         .Rtf = annotation.rtftext
                     }
-                    xt.TxtSubtitle.Text = rcTmp.Text
+                        xt.TxtSubtitle.Text = rcTmp.Text
+                    End Using
 
                     nSubtitles += 1
 

@@ -145,7 +145,7 @@ Partial Public Class FrmMain
                     fs.Close()
                     Dim Info As New ZipObject With {
                         .created = roLesson.created_at,
-                        .downloaded = String.Format(Now(), csTime)
+                        .downloaded = Now().ToString(csTimeLong)
                     }
                     Dim jsoninfo As String = JsonConvert.SerializeObject(Info)
                     fs = My.Computer.FileSystem.OpenTextFileWriter(Path.Combine(MFFfolder, "info.txt"), False)
@@ -277,8 +277,6 @@ Partial Public Class FrmMain
 
     Private Sub MnuFileOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuFileOpen.Click
 
-        ' Data is reset before the dialog, so cancelling still leaves an empty project.
-        ResetDatas()
         CheckFolders()
 
         Dim OpenFile = New OpenFileDialog With {
@@ -288,7 +286,9 @@ Partial Public Class FrmMain
             .InitialDirectory = sMyRentelioFolder
         }
 
+        ' The project is emptied only once a file is chosen: cancelling keeps it.
         If OpenFile.ShowDialog = DialogResult.OK Then
+            ResetDatas()
             sProjectFullName = OpenFile.FileName
             If bDebugMode Then LblDebug.Text = sProjectFullName
 
@@ -392,8 +392,8 @@ Partial Public Class FrmMain
                 .id = "1",
                 .name = Localize("treRootName", "Lesson Name"),
                 .description = "",
-                .created_at = String.Format(Now(), csTime),
-                .updated_at = String.Format(Now(), csTime),
+                .created_at = Now().ToString(csTimeLong),
+                .updated_at = Now().ToString(csTimeLong),
                 .publisher_id = "999",
                 .user_id = "999",
                 .notes = "",
@@ -617,8 +617,8 @@ Partial Public Class FrmMain
             .voiceinsert = "0",
             .startplayerstate = "0",
             .stopplayerstate = "0",
-            .created_at = String.Format(Now(), csTime),
-            .updated_at = String.Format(Now(), csTime),
+            .created_at = Now().ToString(csTimeLong),
+            .updated_at = Now().ToString(csTimeLong),
             .endbookmark = "0",
             .disablesubtitles = "0",
             .sets = New List(Of mffset)
