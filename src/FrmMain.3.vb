@@ -100,6 +100,8 @@ Partial Public Class FrmMain
             lexercise.order = l - 1
             'redo the associations
             Dim sets As List(Of mffset) = roLesson.exercises(l).sets
+            ' An exercise read from a file may have no sets.
+            If sets Is Nothing Then Continue For
 
             For j As Integer = 0 To lexercise.sets.Count - 1
 
@@ -114,20 +116,20 @@ Partial Public Class FrmMain
                         s.gapfill.mffset_id = s.exercise_id
                     Case "questions"
                         Dim questions As List(Of question) = s.questions
-                        For k As Integer = 0 To questions.Count - 1
+                        For k As Integer = 0 To If(questions Is Nothing, 0, questions.Count) - 1
                             questions(k).mffset_id = s.exercise_id
                         Next
                         s.questions = questions
                     Case "choices"
                         Dim choices As List(Of choice) = s.choices
-                        For k As Integer = 0 To choices.Count - 1
+                        For k As Integer = 0 To If(choices Is Nothing, 0, choices.Count) - 1
                             choices(k).rentelioSet_id = s.exercise_id
                         Next
                         s.choices = choices
 
                     Case "matches"
                         Dim matches As List(Of match) = s.matches
-                        For k As Integer = 0 To matches.Count - 1
+                        For k As Integer = 0 To If(matches Is Nothing, 0, matches.Count) - 1
                             matches(k).mffset_id = s.exercise_id
                         Next
                         s.matches = matches
@@ -143,10 +145,11 @@ Partial Public Class FrmMain
         exercises.RemoveAt(exNo)
         roLesson.exercises = exercises
 
+        ' The parent is read before the node leaves the tree, because a detached node has no
+        ' Parent.
+        Dim selectNode As TreeNode = tnCurrentNode.Parent
         tnCurrentNode.Remove()
 
-        ' This is read after the node is removed from the tree.
-        Dim selectNode As TreeNode = tnCurrentNode.Parent
         ' The stored root click arguments are replayed only if a root click has been recorded.
         If eRoot IsNot Nothing Then
             TreLesson_NodeMouseClick(TreLesson.Nodes(0), eRoot)
@@ -292,19 +295,18 @@ Partial Public Class FrmMain
         Dim exercises As List(Of exercise) = roLesson.exercises
         Dim currentexercise As exercise = exercises(exNo)
         Dim sets As List(Of mffset) = currentexercise.sets
-        ' Only sets after the deleted one shift down. Description, textarea and gapfill sets
-        ' renumber their own id. Question, match and choice sets renumber the mffset_id of their
-        ' items.
+        ' Only sets after the deleted one shift down: each takes its new position as id and
+        ' order. Question, match and choice sets also renumber the mffset_id of their items.
         For k As Integer = acNo + 1 To sets.Count - 1
             Dim q As mffset = sets(k)
+            q.id = k - 1
+            q.order = k - 1
 
             Select Case q.type
-                Case "description", "textarea", "gapfill"
-                    q.id = k - 1
                 Case "questions"
                     Dim questions As List(Of question) = q.questions
 
-                    ' Sets added empty from the menu have no list, so Nothing is skipped here.
+                    ' A set read from a file may have no list, so Nothing is skipped here.
                     If Not questions Is Nothing Then
                         For l As Integer = 0 To questions.Count - 1
                             questions(l).mffset_id = k - 1
@@ -363,11 +365,12 @@ Partial Public Class FrmMain
             Dim exNo As Integer = tnCurrentNode.Index
 
             Dim exercises As List(Of exercise) = roLesson.exercises
-            ' The selected exercise moves down, so its sets' children now point at exNo + 1. The
-            ' next exercise's children are pointed at exNo further down, before the two list
-            ' entries are swapped.
+            ' The selected exercise moves down, so its sets and their children now point at
+            ' exNo + 1. The next exercise's sets and children are pointed at exNo further down,
+            ' before the two list entries are swapped.
             If Not exercises(exNo).sets Is Nothing Then
                 For k As Integer = 0 To exercises(exNo).sets.Count - 1
+                    exercises(exNo).sets(k).exercise_id = exNo + 1
                     Select Case exercises(exNo).sets(k).type
                         Case "description"
                             exercises(exNo).sets(k).description.mffset_id = exNo + 1
@@ -378,19 +381,19 @@ Partial Public Class FrmMain
 
                         Case "questions"
                             Dim questions As List(Of question) = exercises(exNo).sets(k).questions
-                            For l As Integer = 0 To questions.Count - 1
+                            For l As Integer = 0 To If(questions Is Nothing, 0, questions.Count) - 1
                                 questions(l).mffset_id = exNo + 1
                             Next
                             exercises(exNo).sets(k).questions = questions
                         Case "matches"
                             Dim matches As List(Of match) = exercises(exNo).sets(k).matches
-                            For l As Integer = 0 To matches.Count - 1
+                            For l As Integer = 0 To If(matches Is Nothing, 0, matches.Count) - 1
                                 matches(l).mffset_id = exNo + 1
                             Next
                             exercises(exNo).sets(k).matches = matches
                         Case "choices"
                             Dim choices As List(Of choice) = exercises(exNo).sets(k).choices
-                            For l As Integer = 0 To choices.Count - 1
+                            For l As Integer = 0 To If(choices Is Nothing, 0, choices.Count) - 1
                                 choices(l).rentelioSet_id = exNo + 1
                             Next
                             exercises(exNo).sets(k).choices = choices
@@ -402,6 +405,7 @@ Partial Public Class FrmMain
             ' ArgumentOutOfRangeException.
             If Not exercises(exNo + 1).sets Is Nothing Then
                 For k As Integer = 0 To exercises(exNo + 1).sets.Count - 1
+                    exercises(exNo + 1).sets(k).exercise_id = exNo
                     Select Case exercises(exNo + 1).sets(k).type
                         Case "description"
                             exercises(exNo + 1).sets(k).description.mffset_id = exNo
@@ -411,20 +415,20 @@ Partial Public Class FrmMain
                             exercises(exNo + 1).sets(k).gapfill.mffset_id = exNo
                         Case "questions"
                             Dim questions As List(Of question) = exercises(exNo + 1).sets(k).questions
-                            For l As Integer = 0 To questions.Count - 1
+                            For l As Integer = 0 To If(questions Is Nothing, 0, questions.Count) - 1
                                 questions(l).mffset_id = exNo
                             Next
                             exercises(exNo + 1).sets(k).questions = questions
                         Case "matches"
                             Dim matches As List(Of match) = exercises(exNo + 1).sets(k).matches
-                            For l As Integer = 0 To matches.Count - 1
+                            For l As Integer = 0 To If(matches Is Nothing, 0, matches.Count) - 1
                                 matches(l).mffset_id = exNo
                             Next
                             exercises(exNo + 1).sets(k).matches = matches
 
                         Case "choices"
                             Dim choices As List(Of choice) = exercises(exNo + 1).sets(k).choices
-                            For l As Integer = 0 To choices.Count - 1
+                            For l As Integer = 0 To If(choices Is Nothing, 0, choices.Count) - 1
                                 choices(l).rentelioSet_id = exNo
                             Next
                             exercises(exNo + 1).sets(k).choices = choices
@@ -435,10 +439,14 @@ Partial Public Class FrmMain
 
 
             ' The swap happens only after both exercises' child links have been rewritten for
-            ' their new positions.
+            ' their new positions. Each exercise then takes its new position as id and order.
             Dim lescurrent As exercise = exercises(exNo + 1)
             exercises(exNo + 1) = exercises(exNo)
             exercises(exNo) = lescurrent
+            exercises(exNo).id = exNo
+            exercises(exNo).order = exNo
+            exercises(exNo + 1).id = exNo + 1
+            exercises(exNo + 1).order = exNo + 1
             roLesson.exercises = exercises
 
 

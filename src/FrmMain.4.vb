@@ -12,7 +12,8 @@ Partial Public Class FrmMain
 
     ' Exercise nodes carry tags that are multiples of 1000, and the root carries 0, which is the
     ' same test the click handler uses; any other tag is an activity. Moving an exercise also
-    ' renumbers the mffset_id of every set it contains, while moving an activity changes no ids.
+    ' renumbers its id and order and the exercise_id and mffset_id of every set it contains,
+    ' while moving an activity changes no ids.
     If iNodeId Mod 1000 = 0 Then
 
       Dim iCurrentLine As Integer = tnCurrentNode.Index
@@ -22,11 +23,12 @@ Partial Public Class FrmMain
       Dim theExercise As exercise
       'First update embedded titles before moving
       If theData(iCurrentLine).sets IsNot Nothing Then
-        ' Each set keeps the zero-based position of its exercise in mffset_id, as a string. The
-        ' ids are written before the swap, while iCurrentLine still points at the exercise being
-        ' moved. Moving the exercise at index 3 up gives its sets "2", and the sets of the
-        ' exercise at index 2 get "3".
+        ' Each set keeps the zero-based position of its exercise in exercise_id, and its children
+        ' in mffset_id, as a string. The ids are written before the swap, while iCurrentLine still
+        ' points at the exercise being moved. Moving the exercise at index 3 up gives its sets "2",
+        ' and the sets of the exercise at index 2 get "3".
         For index As Integer = 0 To theData(iCurrentLine).sets.Count - 1
+          theData(iCurrentLine).sets(index).exercise_id = CStr(iCurrentLine - 1)
           ' Set types not listed here keep their current id.
           Select Case theData(iCurrentLine).sets(index).type
             Case "description"
@@ -37,19 +39,19 @@ Partial Public Class FrmMain
               theData(iCurrentLine).sets(index).gapfill.mffset_id = CStr((iCurrentLine - 1))
             Case "questions"
               Dim theList As List(Of question) = theData(iCurrentLine).sets(index).questions
-              For index2 As Integer = 0 To theList.Count - 1
+              For index2 As Integer = 0 To If(theList Is Nothing, 0, theList.Count) - 1
                 theList(index2).mffset_id = CStr(iCurrentLine - 1)
               Next
               theData(iCurrentLine).sets(index).questions = theList
             Case "matches"
               Dim theList As List(Of match) = theData(iCurrentLine).sets(index).matches
-              For index2 As Integer = 0 To theList.Count - 1
+              For index2 As Integer = 0 To If(theList Is Nothing, 0, theList.Count) - 1
                 theList(index2).mffset_id = CStr(iCurrentLine - 1)
               Next
               theData(iCurrentLine).sets(index).matches = theList
             Case "choices"
               Dim theList As List(Of choice) = theData(iCurrentLine).sets(index).choices
-              For index2 As Integer = 0 To theList.Count - 1
+              For index2 As Integer = 0 To If(theList Is Nothing, 0, theList.Count) - 1
                 theList(index2).rentelioSet_id = CStr(iCurrentLine - 1)
               Next
               theData(iCurrentLine).sets(index).choices = theList
@@ -59,6 +61,7 @@ Partial Public Class FrmMain
       ' The neighbour above moves down into iCurrentLine, so its sets take that index.
       If theData(iCurrentLine - 1).sets IsNot Nothing Then
         For index As Integer = 0 To theData(iCurrentLine - 1).sets.Count - 1
+          theData(iCurrentLine - 1).sets(index).exercise_id = CStr(iCurrentLine)
           Select Case theData(iCurrentLine - 1).sets(index).type
             Case "description"
               theData(iCurrentLine - 1).sets(index).description.mffset_id = CStr(iCurrentLine)
@@ -68,19 +71,19 @@ Partial Public Class FrmMain
               theData(iCurrentLine - 1).sets(index).gapfill.mffset_id = CStr(iCurrentLine)
             Case "questions"
               Dim theList As List(Of question) = theData(iCurrentLine - 1).sets(index).questions
-              For index2 As Integer = 0 To theList.Count - 1
+              For index2 As Integer = 0 To If(theList Is Nothing, 0, theList.Count) - 1
                 theList(index2).mffset_id = CStr(iCurrentLine)
               Next
               theData(iCurrentLine - 1).sets(index).questions = theList
             Case "matches"
               Dim theList As List(Of match) = theData(iCurrentLine - 1).sets(index).matches
-              For index2 As Integer = 0 To theList.Count - 1
+              For index2 As Integer = 0 To If(theList Is Nothing, 0, theList.Count) - 1
                 theList(index2).mffset_id = CStr(iCurrentLine)
               Next
               theData(iCurrentLine - 1).sets(index).matches = theList
             Case "choices"
               Dim theList As List(Of choice) = theData(iCurrentLine - 1).sets(index).choices
-              For index2 As Integer = 0 To theList.Count - 1
+              For index2 As Integer = 0 To If(theList Is Nothing, 0, theList.Count) - 1
                 theList(index2).rentelioSet_id = CStr(iCurrentLine)
               Next
               theData(iCurrentLine - 1).sets(index).choices = theList
@@ -93,6 +96,11 @@ Partial Public Class FrmMain
       ' in UpdateUpDownButtons, which keeps iCurrentLine - 1 at 0 or above.
       theData(iCurrentLine - 1) = theData(iCurrentLine)
       theData(iCurrentLine) = theExercise
+      ' Each exercise takes its new position as id and order.
+      theData(iCurrentLine - 1).id = CStr(iCurrentLine - 1)
+      theData(iCurrentLine - 1).order = CStr(iCurrentLine - 1)
+      theData(iCurrentLine).id = CStr(iCurrentLine)
+      theData(iCurrentLine).order = CStr(iCurrentLine)
       roLesson.exercises = theData
 
     Else

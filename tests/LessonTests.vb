@@ -120,12 +120,28 @@ Public Class LessonTests
                 f.BtnNodeUp.PerformClick()
                 Assert.Equal({"Listen (Copy)", "Exercise 2", "Listen"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
                 Assert.Equal({"Listen (Copy)", "Exercise 2", "Listen"}, f.TreLesson.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
+                ' Each moved exercise takes its position as id and order, and its sets follow it.
+                Assert.Equal({"0|0|00", "1|1|", "2|2|22"}, Lesson(f).exercises.Select(Function(x) x.id & "|" & x.order & "|" & String.Concat(x.sets.Select(Function(s) s.exercise_id))).ToArray())
 
                 RightClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
                 f.PopExDelete.PerformClick()
                 Assert.Equal({"Exercise 2", "Listen"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
                 Assert.Equal(2, f.TreLesson.Nodes(0).Nodes.Count)
                 Assert.Equal("0", CStr(Lesson(f).exercises(0).id))
+
+                ' A lesson file may hold an exercise without sets and a questions set without its list.
+                Dim sOld As String = Path.Combine(TestMedia.Folder, "old.json")
+                File.WriteAllText(sOld, "{""name"":""Old"",""description"":"""",""copyright"":"""",""exercises"":[{""title"":""W"",""description"":"""",""sets"":[]}," &
+                                  "{""title"":""X"",""description"":"""",""sets"":[{""type"":""questions"",""questions"":null}]},{""title"":""Y"",""description"":"""",""sets"":null}]}")
+                Ui.Answer(sOld)
+                Ui.Invoke(f, "MnuFileImportRENTELIO_Click", Nothing, EventArgs.Empty)
+                ClickNode(f, f.TreLesson.Nodes(0).Nodes(1))
+                f.BtnNodeDown.PerformClick()
+                ClickNode(f, f.TreLesson.Nodes(0).Nodes(2))
+                f.BtnNodeUp.PerformClick()
+                RightClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
+                f.PopExDelete.PerformClick()
+                Assert.Equal({"X", "Y"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
             End Sub)
     End Sub
 
@@ -221,6 +237,7 @@ Public Class LessonTests
                 RightClickNode(f, tnExercise.Nodes(0))
                 f.PopActivityDelete.PerformClick()
                 Assert.Equal({"questions", "description"}, Lesson(f).exercises(0).sets.Select(Function(x) x.type).ToArray())
+                Assert.Equal({"0|0", "1|1"}, Lesson(f).exercises(0).sets.Select(Function(x) x.id & "|" & x.order).ToArray())
                 Assert.Equal(2, tnExercise.Nodes.Count)
 
                 ClickNode(f, f.TreLesson.Nodes(0).Nodes(1))
