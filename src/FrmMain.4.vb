@@ -602,7 +602,7 @@ Partial Public Class FrmMain
     FrmHtml.TxtEditor.Text = strHtml
     ScanGapsInText()
     FrmHtml.ShowDialog()
-    strHtml = FrmHtml.TxtEditor.Text.Replace("/images", "images")
+    strHtml = FrmHtml.TxtEditor.Text.Replace("images", "/images")
     strHtml = strHtml.Replace("<br><br>", "<br>")
     strHtml = strHtml.Replace(vbCrLf & vbCrLf, vbCrLf)
     TxtActGapfill.Text = strHtml

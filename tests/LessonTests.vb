@@ -296,7 +296,7 @@ Public Class LessonTests
                 ClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
                 f.PopExAddGapfill.PerformClick()
                 ClickNode(f, f.TreLesson.Nodes(0).Nodes(0).Nodes(0))
-                f.TxtActGapfill.Text = "The <gap>cat</gap> sat on the mat."
+                f.TxtActGapfill.Text = "The <gap>cat</gap> sat on the mat. <img src=""/images/map.png"">"
                 Dim bGapButtonOnGap As Boolean = True
                 Ui.Answer(Sub(d As Form)
                               Dim fh As FrmHtml = CType(d, FrmHtml)
@@ -316,7 +316,7 @@ Public Class LessonTests
                           End Sub)
                 f.BtnGapfillHtml.PerformClick()
                 Assert.False(bGapButtonOnGap)
-                Assert.Equal("The cat sat on the <gap>mat</gap>.", f.TxtActGapfill.Text)
+                Assert.Equal("The cat sat on the <gap>mat</gap>. <img src=""/images/map.png"">", f.TxtActGapfill.Text)
             End Sub)
     End Sub
 
