@@ -42,9 +42,8 @@ Partial Public Class FrmMain
             BtnActQuestionOK.BackColor = cModified
             GrdActQuestions.Rows.Add(New Object() {FrmQuestion.TxtQuestion.Text, FrmQuestion.TxtAnswer.Text})
 
-            ' A new row is appended last, so there is nothing below it to move down to.
-            BtnActQuestionMoveDown.Visible = False
-            BtnActQuestionMoveUp.Visible = GrdActQuestions.Rows.Count > 0
+            ' The move buttons follow the current row, which the new row need not be.
+            GrdActQuestions_CellClick(GrdActQuestions, Nothing)
         End If
     End Sub
 
@@ -217,8 +216,7 @@ Partial Public Class FrmMain
             GrdActMatches.Rows.Add(New Object() {FrmQuestion.TxtQuestion.Text, FrmQuestion.TxtAnswer.Text})
             BtnActMatchesOK_Click(Nothing, Nothing)
 
-            BtnActMatchesMoveDown.Visible = False
-            BtnActMatchesMoveUp.Visible = GrdActMatches.Rows.Count > 0
+            GrdActMatches_CellClick(GrdActMatches, Nothing)
         End If
     End Sub
 
@@ -376,8 +374,7 @@ Partial Public Class FrmMain
 
             GrdActChoices.Rows.Add(New Object() {FrmQuestion.TxtQuestion.Text, nValue})
 
-            BtnActChoicesMoveDown.Visible = False
-            BtnActChoicesMoveUp.Visible = GrdActChoices.Rows.Count > 0
+            GrdActChoices_CellClick(GrdActChoices, Nothing)
         End If
     End Sub
 
@@ -518,6 +515,8 @@ Partial Public Class FrmMain
                         .Cells(1).Value = CheckState.Checked
                 End Select
             End With
+            bDocumentModified = True
+            BtnActChoicesOK.BackColor = cModified
         End If
     End Sub
 

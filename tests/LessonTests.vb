@@ -213,8 +213,10 @@ Public Class LessonTests
                 Assert.True(bCorrectBoxShown And Not bAnswerBoxShown)
                 AnswerQuestion("Lyon")
                 f.BtnActChoiceAdd.PerformClick()
+                f.BtnActChoicesOK.PerformClick()
                 f.GrdActChoices.CurrentCell = f.GrdActChoices.Rows(1).Cells(0)
                 Ui.Invoke(f, "GrdActChoices_CellDoubleClick", f.GrdActChoices, New DataGridViewCellEventArgs(0, 1))
+                Assert.Equal(f.cModified, f.BtnActChoicesOK.BackColor)
                 f.BtnActChoicesOK.PerformClick()
                 Assert.Equal({"Paris|1", "Lyon|1"}, aSets(5).choices.Select(Function(c) c.question & "|" & c.value).ToArray())
 
