@@ -79,10 +79,10 @@ Public Class FrmHtml
         Dim myString As String = TxtEditor.SelectedText
         Dim myRegex As New Regex("\w+", RegexOptions.IgnoreCase)
         ' If the selection has no word characters, the length is 0 and the selection collapses to
-        ' the caret. Otherwise only the first run of word characters stays selected.
-        Dim matchedString As String = myRegex.Match(myString).Groups(0).Value
-        Dim position As Integer = TxtEditor.SelectionStart
-        TxtEditor.Select(position, matchedString.Length)
+        ' the caret. Otherwise only the first run of word characters stays selected, in its place.
+        Dim matchedWord As Match = myRegex.Match(myString)
+        Dim position As Integer = TxtEditor.SelectionStart + matchedWord.Index
+        TxtEditor.Select(position, matchedWord.Length)
 
     End Sub
 
@@ -109,12 +109,15 @@ Public Class FrmHtml
                     BtnGap.Tag = 0
                 End If
             ' A total of 2 counts as one gap only when there is one opening and one closing tag.
-            ' Two of the same kind change nothing here.
+            ' Two of the same kind disable the button.
             Case 2
                 If iNbOpen = iNbClose Then
                     BtnGap.Text = FrmMain.Localize("btnRemoveGap", "Remove the Gap")
                     BtnGap.Enabled = True
                     BtnGap.Tag = 1
+                Else
+                    BtnGap.Enabled = False
+                    BtnGap.Tag = -1
                 End If
                 Exit Sub
             Case Else
@@ -135,10 +138,10 @@ Public Class FrmHtml
 
         TxtEditor.Visible = True
         TxtEditor.BringToFront()
-        Dim sPath As String = FrmMain.sMyRentelioFolder.Replace("\\", "/")
-        ' Relative sources such as "images/name.png" resolve against this base. Only doubled
-        ' backslashes are turned into slashes.
-        Dim sHTML As String = "<head><base href=""" & sPath & "\"">" & Environment.NewLine
+        Dim sPath As String = "file:///" & FrmMain.sMyRentelioFolder.Replace("\", "/")
+        ' Relative sources such as "images/name.png" resolve against this base, the folder's
+        ' file URL.
+        Dim sHTML As String = "<head><base href=""" & sPath & "/"">" & Environment.NewLine
         sHTML = sHTML & "<link rel=""StyleSheet"" href=""file:///" & Application.StartupPath.Replace("\", "/") & "/css/bootstrap.css"" type=""text/css"" />" & Environment.NewLine
         sHTML = sHTML & "<link rel=""StyleSheet"" href=""file:///" & Application.StartupPath.Replace("\", "/") & "/css/app.css"" type=""text/css"" />" & Environment.NewLine
         sHTML = sHTML & "</head><body>"
@@ -293,9 +296,9 @@ Public Class FrmHtml
                     My.Computer.FileSystem.CopyFile(dlgImages.FileName, newImage)
                 End If
                 Dim sText As String = "<img src=""images/" & IO.Path.GetFileName(dlgImages.FileName) & """ width=100%>"
-                ' Inserts at the caret and ignores any selection. Reassigning Text drops the
-                ' colouring already applied in the editor.
-                TxtEditor.Text = TxtEditor.Text.Insert(TxtEditor.SelectionStart, sText)
+                ' Inserts at the caret and ignores any selection. The gaps keep their colouring.
+                TxtEditor.Select(TxtEditor.SelectionStart, 0)
+                TxtEditor.SelectedText = sText
 
             Catch ex As Exception
                 ' If the copy fails, only a message is shown and nothing is inserted.
