@@ -70,6 +70,7 @@ Public Class LessonTests
                 Assert.Equal("About verbs", Lesson(f).description)
                 Assert.Equal("For level 2", Lesson(f).notes)
                 Assert.Equal("Verbs.smp", f.sProjectShortName)
+                Assert.Matches("^\d\d:\d\d\.\d{3}$", Lesson(f).updated_at)
                 Assert.Equal(f.cGrayLight, f.BtnRootValid.BackColor)
             End Sub)
     End Sub
@@ -95,6 +96,7 @@ Public Class LessonTests
                 f.BtnExOK.PerformClick()
                 Dim oListen As FrmMain.exercise = Lesson(f).exercises(0)
                 Assert.Equal({"Listen", "75", "1", "2", "1", "2", "1", "3"}, {oListen.title, oListen.timelimit, oListen.voiceinsert, oListen.disablesubtitles, oListen.bookmark, oListen.endbookmark, oListen.startplayerstate, oListen.stopplayerstate})
+                Assert.Matches("^\d\d:\d\d\.\d{3}$", oListen.updated_at)
                 Assert.Equal("Listen", tnRoot.Nodes(0).Text)
 
                 f.PopExAddQuestion.PerformClick()
@@ -120,12 +122,28 @@ Public Class LessonTests
                 f.BtnNodeUp.PerformClick()
                 Assert.Equal({"Listen (Copy)", "Exercise 2", "Listen"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
                 Assert.Equal({"Listen (Copy)", "Exercise 2", "Listen"}, f.TreLesson.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
+                ' Each moved exercise takes its position as id and order, and its sets follow it.
+                Assert.Equal({"0|0|00", "1|1|", "2|2|22"}, Lesson(f).exercises.Select(Function(x) x.id & "|" & x.order & "|" & String.Concat(x.sets.Select(Function(s) s.exercise_id))).ToArray())
 
                 RightClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
                 f.PopExDelete.PerformClick()
                 Assert.Equal({"Exercise 2", "Listen"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
                 Assert.Equal(2, f.TreLesson.Nodes(0).Nodes.Count)
                 Assert.Equal("0", CStr(Lesson(f).exercises(0).id))
+
+                ' A lesson file may hold an exercise without sets and a questions set without its list.
+                Dim sOld As String = Path.Combine(TestMedia.Folder, "old.json")
+                File.WriteAllText(sOld, "{""name"":""Old"",""description"":"""",""copyright"":"""",""exercises"":[{""title"":""W"",""description"":"""",""sets"":[]}," &
+                                  "{""title"":""X"",""description"":"""",""sets"":[{""type"":""questions"",""questions"":null}]},{""title"":""Y"",""description"":"""",""sets"":null}]}")
+                Ui.Answer(sOld)
+                Ui.Invoke(f, "MnuFileImportRENTELIO_Click", Nothing, EventArgs.Empty)
+                ClickNode(f, f.TreLesson.Nodes(0).Nodes(1))
+                f.BtnNodeDown.PerformClick()
+                ClickNode(f, f.TreLesson.Nodes(0).Nodes(2))
+                f.BtnNodeUp.PerformClick()
+                RightClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
+                f.PopExDelete.PerformClick()
+                Assert.Equal({"X", "Y"}, Lesson(f).exercises.Select(Function(x) x.title).ToArray())
             End Sub)
     End Sub
 
@@ -195,8 +213,10 @@ Public Class LessonTests
                 Assert.True(bCorrectBoxShown And Not bAnswerBoxShown)
                 AnswerQuestion("Lyon")
                 f.BtnActChoiceAdd.PerformClick()
+                f.BtnActChoicesOK.PerformClick()
                 f.GrdActChoices.CurrentCell = f.GrdActChoices.Rows(1).Cells(0)
                 Ui.Invoke(f, "GrdActChoices_CellDoubleClick", f.GrdActChoices, New DataGridViewCellEventArgs(0, 1))
+                Assert.Equal(f.cModified, f.BtnActChoicesOK.BackColor)
                 f.BtnActChoicesOK.PerformClick()
                 Assert.Equal({"Paris|1", "Lyon|1"}, aSets(5).choices.Select(Function(c) c.question & "|" & c.value).ToArray())
 
@@ -221,6 +241,7 @@ Public Class LessonTests
                 RightClickNode(f, tnExercise.Nodes(0))
                 f.PopActivityDelete.PerformClick()
                 Assert.Equal({"questions", "description"}, Lesson(f).exercises(0).sets.Select(Function(x) x.type).ToArray())
+                Assert.Equal({"0|0", "1|1"}, Lesson(f).exercises(0).sets.Select(Function(x) x.id & "|" & x.order).ToArray())
                 Assert.Equal(2, tnExercise.Nodes.Count)
 
                 ClickNode(f, f.TreLesson.Nodes(0).Nodes(1))
@@ -277,7 +298,7 @@ Public Class LessonTests
                 ClickNode(f, f.TreLesson.Nodes(0).Nodes(0))
                 f.PopExAddGapfill.PerformClick()
                 ClickNode(f, f.TreLesson.Nodes(0).Nodes(0).Nodes(0))
-                f.TxtActGapfill.Text = "The <gap>cat</gap> sat on the mat."
+                f.TxtActGapfill.Text = "The <gap>cat</gap> sat on the mat. <img src=""/images/map.png"">"
                 Dim bGapButtonOnGap As Boolean = True
                 Ui.Answer(Sub(d As Form)
                               Dim fh As FrmHtml = CType(d, FrmHtml)
@@ -297,7 +318,7 @@ Public Class LessonTests
                           End Sub)
                 f.BtnGapfillHtml.PerformClick()
                 Assert.False(bGapButtonOnGap)
-                Assert.Equal("The cat sat on the <gap>mat</gap>.", f.TxtActGapfill.Text)
+                Assert.Equal("The cat sat on the <gap>mat</gap>. <img src=""/images/map.png"">", f.TxtActGapfill.Text)
             End Sub)
     End Sub
 
