@@ -182,7 +182,7 @@ Partial Public Class FrmMain
                 .startplayerstate = roLesson.exercises(iCurrentEx).startplayerstate,
                 .stopplayerstate = roLesson.exercises(iCurrentEx).stopplayerstate,
                 .created_at = roLesson.exercises(iCurrentEx).created_at,
-                .updated_at = Now.ToString,
+                .updated_at = Now.ToString(csTimeLong),
                 .endbookmark = roLesson.exercises(iCurrentEx).endbookmark,
                 .disablesubtitles = roLesson.exercises(iCurrentEx).disablesubtitles
             }

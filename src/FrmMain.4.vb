@@ -431,7 +431,7 @@ Partial Public Class FrmMain
 
     roLesson.name = TxtRootName.Text
     roLesson.description = TxtRootDescription.Text
-    roLesson.updated_at = Now.ToString(csTime)
+    roLesson.updated_at = Now.ToString(csTimeLong)
     roLesson.notes = TxtRootNotes.Text
     roLesson.language = FrmPreferences.CmbExerciseLanguage.Text
     roLesson.copyright = FrmPreferences.TxtExerciseCopyright.Text
@@ -495,7 +495,7 @@ Partial Public Class FrmMain
     theEx.voiceinsert = CmbExVoiceInsert.SelectedIndex.ToString
     theEx.startplayerstate = CmbExStateBegin.SelectedIndex.ToString
     theEx.stopplayerstate = CmbExStateEnd.SelectedIndex.ToString
-    theEx.updated_at = Now.ToString(csTime)
+    theEx.updated_at = Now.ToString(csTimeLong)
     theEx.endbookmark = NumExBkEnd.Value.ToString
     theEx.disablesubtitles = CmbExSubtitles.SelectedIndex.ToString
     roLesson.exercises(iCurrentEx) = theEx

@@ -70,7 +70,7 @@ Public Class LessonTests
                 Assert.Equal("About verbs", Lesson(f).description)
                 Assert.Equal("For level 2", Lesson(f).notes)
                 Assert.Equal("Verbs.smp", f.sProjectShortName)
-                Assert.Matches("^\d\d:\d\d\.\d{3}$", Lesson(f).updated_at)
+                Assert.Matches("^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d$", Lesson(f).updated_at)
                 Assert.Equal(f.cGrayLight, f.BtnRootValid.BackColor)
             End Sub)
     End Sub
@@ -96,7 +96,7 @@ Public Class LessonTests
                 f.BtnExOK.PerformClick()
                 Dim oListen As FrmMain.exercise = Lesson(f).exercises(0)
                 Assert.Equal({"Listen", "75", "1", "2", "1", "2", "1", "3"}, {oListen.title, oListen.timelimit, oListen.voiceinsert, oListen.disablesubtitles, oListen.bookmark, oListen.endbookmark, oListen.startplayerstate, oListen.stopplayerstate})
-                Assert.Matches("^\d\d:\d\d\.\d{3}$", oListen.updated_at)
+                Assert.Matches("^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d$", oListen.updated_at)
                 Assert.Equal("Listen", tnRoot.Nodes(0).Text)
 
                 f.PopExAddQuestion.PerformClick()
