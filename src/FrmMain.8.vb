@@ -369,11 +369,11 @@ Partial Public Class FrmMain
 
         LblMediaPosition.Text = tpos.ToString(csTime)
 
-        ' When the cursor comes within 100 pixels of the right edge, the panel scrolls on by 350
-        ' pixels.
-        If PicCursor.Location.X > PnlMediaR.Width - 100 Then
+        ' When the cursor comes within 100 pixels of the right edge of a panel that scrolls, the
+        ' panel scrolls on by 350 pixels, no further than its end.
+        If PicCursor.Location.X > PnlMediaR.Width - 100 And PnlMediaR.HorizontalScroll.Visible Then
             With PnlMediaR.HorizontalScroll
-                .Value += 350
+                .Value = Math.Min(.Value + 350, .Maximum)
             End With
         End If
 
@@ -415,9 +415,9 @@ Partial Public Class FrmMain
             mPlayer.Stop()
         End If
 
-        If PicCursor.Location.X > PnlMediaR.Width - 100 Then
+        If PicCursor.Location.X > PnlMediaR.Width - 100 And PnlMediaR.HorizontalScroll.Visible Then
             With PnlMediaR.HorizontalScroll
-                .Value += 350
+                .Value = Math.Min(.Value + 350, .Maximum)
             End With
         End If
 

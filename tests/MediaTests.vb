@@ -83,6 +83,18 @@ Public Class MediaTests
                 Assert.Equal("00:00.000", f.LblMediaPosition.Text)
                 Assert.Equal(TimeSpan.Zero, f.auReader.CurrentTime)
             End Sub)
+        ' The timeline of an audio or a video track that fits the panel does not scroll when the
+        ' player's cursor nears its right edge.
+        Ui.Run(
+            Sub()
+                Dim f As FrmMain = Ui.Main
+                For Each k In {(f.MnuContentFileAudio, TestMedia.Wav("tone80.wav", 80), "TmrAudio_Tick"), (f.MnuContentFileVideo, TestMedia.Mp4("long.mp4", 80), "TmrVideo_Tick")}
+                    OpenTrack(f, k.Item1, k.Item2)
+                    Ui.Click(f.PicGraphe, 40 + 785, 100)
+                    Ui.Invoke(f, k.Item3, Nothing, EventArgs.Empty)
+                    Assert.Equal(0, f.PnlMediaR.HorizontalScroll.Value)
+                Next
+            End Sub)
     End Sub
 
     <Fact>
