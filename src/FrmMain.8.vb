@@ -17,13 +17,6 @@ Partial Public Class FrmMain
 
     Private Sub BtnRecordTTS_Click(sender As Object, e As EventArgs) Handles BtnRecordTTS.Click
         If Not Me.RtfTTS.Text = "" Then
-            ' Releases the currently loaded audio, which may be the very file about to be
-            ' overwritten.
-            If Not auReader Is Nothing Then
-                TmrAudio.Stop()
-                auWaveOut.Stop()
-                auReader.Close()
-            End If
             Dim svRecord As New SpeechSynthesizer
             Dim sFile As String = ""
 
@@ -45,6 +38,13 @@ Partial Public Class FrmMain
                     If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                         sFile = .FileName
                         Me.Cursor = Cursors.WaitCursor
+                        ' Releases the currently loaded audio, which may be the very file about to
+                        ' be overwritten.
+                        If Not auReader Is Nothing Then
+                            TmrAudio.Stop()
+                            auWaveOut.Stop()
+                            auReader.Close()
+                        End If
 
                         Select Case LCase(IO.Path.GetExtension(sFile))
                             Case ".mp3"
@@ -69,10 +69,6 @@ Partial Public Class FrmMain
                                 svRecord.SetOutputToWaveFile(sFile, New System.Speech.AudioFormat.SpeechAudioFormatInfo(32000, System.Speech.AudioFormat.AudioBitsPerSample.Sixteen, System.Speech.AudioFormat.AudioChannel.Mono))
                                 svRecord.Speak(Me.RtfTTS.Text)
                         End Select
-                    Else
-                        ' Cancel re-enters the whole routine, so the save dialog reappears until a
-                        ' file is chosen.
-                        Call BtnRecordTTS_Click(Nothing, Nothing)   ' Recurse if user presses cancel in FileSaveDialog
                     End If
                 End With
             Catch ex As Exception
@@ -83,6 +79,8 @@ Partial Public Class FrmMain
 
             Me.Cursor = Cursors.Default
 
+            ' Cancel, or a failure before a file is chosen, leaves the track and the panel as they were.
+            If sFile = "" Then Exit Sub
             Call OpenFileMedia(sFile, MediaType.Audio)
 
             PnlTTSR.Visible = False

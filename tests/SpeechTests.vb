@@ -107,6 +107,13 @@ Public Class SpeechTests
                 Dim f As FrmMain = Ui.Main
                 f.MnuContentFileTTS.PerformClick()
                 f.RtfTTS.Text = "Hello."
+                ' Cancel in the save dialog writes nothing and leaves the track and the panel as they were.
+                Ui.Answer("Cancel", sWav)
+                f.BtnRecordTTS.PerformClick()
+                Assert.False(File.Exists(sWav))
+                Assert.True(f.PnlTTS.Visible)
+                f.BtnAudioStop.PerformClick()
+                Assert.Equal(TimeSpan.Zero, f.auReader.CurrentTime)
                 Ui.Answer(sWav)
                 f.BtnRecordTTS.PerformClick()
                 Assert.Empty(Ui.Messages)
@@ -122,9 +129,10 @@ Public Class SpeechTests
                 Dim f As FrmMain = OpenSpeech()
                 f.RtfTTS.Text = "Hello."
                 f.CmbTTS.Items.Clear()
-                Ui.Answer("OK", "Cancel")
+                Ui.Answer("OK")
                 f.BtnRecordTTS.PerformClick()
                 Assert.Contains(Ui.Messages, Function(s) s.Contains("ArgumentOutOfRangeException"))
+                Assert.True(f.PnlTTS.Visible)
                 Ui.Invoke(f, "GetAvailableVoices")
             End Sub)
     End Sub
