@@ -48,23 +48,24 @@ Partial Public Class FrmMain
 
                         Select Case LCase(IO.Path.GetExtension(sFile))
                             Case ".mp3"
-                                Dim mw As New System.IO.FileStream(sFile, IO.FileMode.Create)
-                                ' This format must match the SpeechAudioFormatInfo below (32 kHz,
-                                ' 16-bit, mono), because the synthesizer writes raw PCM straight
-                                ' into the LAME writer. 320 is the MP3 bitrate in kbps.
-                                Dim wf As WaveFormat = New WaveFormat(32000, 16, 1)
-                                Dim lw As LameMP3FileWriter = New LameMP3FileWriter(mw, wf, 320)
+                                Using mw As New System.IO.FileStream(sFile, IO.FileMode.Create)
+                                    ' This format must match the SpeechAudioFormatInfo below (32 kHz,
+                                    ' 16-bit, mono), because the synthesizer writes raw PCM straight
+                                    ' into the LAME writer. 320 is the MP3 bitrate in kbps.
+                                    Dim wf As WaveFormat = New WaveFormat(32000, 16, 1)
+                                    Using lw As LameMP3FileWriter = New LameMP3FileWriter(mw, wf, 320)
 
-                                Dim sa As New System.Speech.AudioFormat.SpeechAudioFormatInfo(32000, System.Speech.AudioFormat.AudioBitsPerSample.Sixteen, System.Speech.AudioFormat.AudioChannel.Mono)
-                                svRecord.SetOutputToAudioStream(lw, sa)
+                                        Dim sa As New System.Speech.AudioFormat.SpeechAudioFormatInfo(32000, System.Speech.AudioFormat.AudioBitsPerSample.Sixteen, System.Speech.AudioFormat.AudioChannel.Mono)
+                                        svRecord.SetOutputToAudioStream(lw, sa)
 
-                                svRecord.Speak(Me.RtfTTS.Text)
-                                ' Detach the synthesizer first, then dispose the writer before the
-                                ' file stream, so the last MP3 frames are flushed into a
-                                ' still-open file.
-                                svRecord.SetOutputToNull()
-                                lw.Dispose()
-                                mw.Dispose()
+                                        svRecord.Speak(Me.RtfTTS.Text)
+                                        ' Detach the synthesizer first; the writer is then disposed
+                                        ' before the file stream, so the last MP3 frames are flushed
+                                        ' into a still-open file. Both are released even when
+                                        ' speaking fails.
+                                        svRecord.SetOutputToNull()
+                                    End Using
+                                End Using
                             Case ".wav"
                                 svRecord.SetOutputToWaveFile(sFile, New System.Speech.AudioFormat.SpeechAudioFormatInfo(32000, System.Speech.AudioFormat.AudioBitsPerSample.Sixteen, System.Speech.AudioFormat.AudioChannel.Mono))
                                 svRecord.Speak(Me.RtfTTS.Text)
