@@ -227,15 +227,11 @@ Partial Public Class FrmMain
                             Dim xTemp As XTabSubtitle = CType(ctlChild, XTabSubtitle)
                             If bShift Then
                                 ' Shift-click sets the Off time and a plain click sets the On
-                                ' time. Each of minutes, seconds and milliseconds is compared with
-                                ' its own counterpart field separately.
-                                xTemp.NumSubMnOff.Value = Math.Max(tThePosition.Minutes, xTemp.NumSubMnOn.Value)
-                                xTemp.NumSubScOff.Value = Math.Max(tThePosition.Seconds, xTemp.NumSubScOn.Value)
-                                xTemp.NumSubMsOff.Value = Math.Max(tThePosition.Milliseconds, xTemp.NumSubMsOn.Value)
+                                ' time. The clicked time is compared with the other time as a
+                                ' whole, so Off is never before On.
+                                xTemp.TimeHide = If(tThePosition > xTemp.TimeShow, tThePosition, xTemp.TimeShow)
                             Else
-                                xTemp.NumSubMnOn.Value = Math.Min(tThePosition.Minutes, xTemp.NumSubMnOff.Value)
-                                xTemp.NumSubScOn.Value = Math.Min(tThePosition.Seconds, xTemp.NumSubScOff.Value)
-                                xTemp.NumSubMsOn.Value = Math.Min(tThePosition.Milliseconds, xTemp.NumSubMsOff.Value)
+                                xTemp.TimeShow = If(tThePosition < xTemp.TimeHide, tThePosition, xTemp.TimeHide)
                             End If
                         End If
                     Next
@@ -248,13 +244,9 @@ Partial Public Class FrmMain
                         If TypeOf ctlChild Is XTabImage Then
                             Dim xTemp As XTabImage = CType(ctlChild, XTabImage)
                             If bShift Then
-                                xTemp.NumImgMnOff.Value = Math.Max(tThePosition.Minutes, xTemp.NumImgMnOn.Value)
-                                xTemp.NumImgScOff.Value = Math.Max(tThePosition.Seconds, xTemp.NumImgScOn.Value)
-                                xTemp.NumImgMsOff.Value = Math.Max(tThePosition.Milliseconds, xTemp.NumImgMsOn.Value)
+                                xTemp.TimeHide = If(tThePosition > xTemp.TimeShow, tThePosition, xTemp.TimeShow)
                             Else
-                                xTemp.NumImgMnOn.Value = Math.Min(tThePosition.Minutes, xTemp.NumImgMnOff.Value)
-                                xTemp.NumImgScOn.Value = Math.Min(tThePosition.Seconds, xTemp.NumImgScOff.Value)
-                                xTemp.NumImgMsOn.Value = Math.Min(tThePosition.Milliseconds, xTemp.NumImgMsOff.Value)
+                                xTemp.TimeShow = If(tThePosition < xTemp.TimeHide, tThePosition, xTemp.TimeHide)
                             End If
                         End If
                     Next

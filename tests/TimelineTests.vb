@@ -22,6 +22,20 @@ Public Class TimelineTests
         If f.vtActiveTags = FrmMain.VisibleTag.None Then mnuPanel.PerformClick()
     End Sub
 
+    ''' <summary>A click on the timeline with the Shift key held down, pressed and released in the window.</summary>
+    Private Shared Sub ShiftClick(f As FrmMain, x As Integer)
+        For Each sKey As String In {"keydown", "keyup"}
+            Using p As Process = Process.Start("xdotool", sKey & " --window " & f.Handle.ToInt64() & " shift")
+                p.WaitForExit()
+            End Using
+            Dim dLimit As Date = Date.Now.AddSeconds(5)
+            Do Until My.Computer.Keyboard.ShiftKeyDown = (sKey = "keydown") Or Date.Now > dLimit
+                Application.DoEvents()
+            Loop
+            If sKey = "keydown" Then Ui.Click(f.PicGraphe, x, 100)
+        Next
+    End Sub
+
     ''' <summary>A click on the Delete button of a tab control's selected page.</summary>
     Private Shared Sub DeleteSelected(tc As TabControl)
         tc.SelectedTab.Controls.OfType(Of Button)().Single().PerformClick()
@@ -92,6 +106,16 @@ Public Class TimelineTests
                         Assert.Contains(True, From x In Enumerable.Range(0, bmpBlank.Width) From y In Enumerable.Range(0, bmpBlank.Height) Select bmpMarker.GetPixel(x, y) <> bmpBlank.GetPixel(x, y))
                     Next
                 Next
+                ' A click sets the selected item's start and a Shift-click its end, each compared
+                ' with the other time as a whole: the image shows from 0:03 to 0:06, the subtitle
+                ' from 0:00 to 0:02.
+                Ui.Click(f.PicGraphe, 40 + 45, 100)
+                Assert.Equal(New TimeSpan(0, 0, 0, 4, 500), Item(Of XTabImage)(f.TabImages, 0).TimeShow)
+                OpenPanel(f, f.MnuContentSubtitles)
+                Ui.Click(f.PicGraphe, 40 + 18, 100)
+                ShiftClick(f, 40 + 52)
+                Dim xSub As XTabSubtitle = Item(Of XTabSubtitle)(f.TabSubtitles, 0)
+                Assert.Equal({New TimeSpan(0, 0, 0, 1, 800), New TimeSpan(0, 0, 0, 5, 200)}, {xSub.TimeShow, xSub.TimeHide})
             End Sub)
     End Sub
 
