@@ -17,13 +17,6 @@ Partial Public Class FrmMain
 
     Private Sub BtnRecordTTS_Click(sender As Object, e As EventArgs) Handles BtnRecordTTS.Click
         If Not Me.RtfTTS.Text = "" Then
-            ' Releases the currently loaded audio, which may be the very file about to be
-            ' overwritten.
-            If Not auReader Is Nothing Then
-                TmrAudio.Stop()
-                auWaveOut.Stop()
-                auReader.Close()
-            End If
             Dim svRecord As New SpeechSynthesizer
             Dim sFile As String = ""
 
@@ -45,34 +38,38 @@ Partial Public Class FrmMain
                     If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                         sFile = .FileName
                         Me.Cursor = Cursors.WaitCursor
+                        ' Releases the currently loaded audio, which may be the very file about to
+                        ' be overwritten.
+                        If Not auReader Is Nothing Then
+                            TmrAudio.Stop()
+                            auWaveOut.Stop()
+                            auReader.Close()
+                        End If
 
                         Select Case LCase(IO.Path.GetExtension(sFile))
                             Case ".mp3"
-                                Dim mw As New System.IO.FileStream(sFile, IO.FileMode.Create)
-                                ' This format must match the SpeechAudioFormatInfo below (32 kHz,
-                                ' 16-bit, mono), because the synthesizer writes raw PCM straight
-                                ' into the LAME writer. 320 is the MP3 bitrate in kbps.
-                                Dim wf As WaveFormat = New WaveFormat(32000, 16, 1)
-                                Dim lw As LameMP3FileWriter = New LameMP3FileWriter(mw, wf, 320)
+                                Using mw As New System.IO.FileStream(sFile, IO.FileMode.Create)
+                                    ' This format must match the SpeechAudioFormatInfo below (32 kHz,
+                                    ' 16-bit, mono), because the synthesizer writes raw PCM straight
+                                    ' into the LAME writer. 320 is the MP3 bitrate in kbps.
+                                    Dim wf As WaveFormat = New WaveFormat(32000, 16, 1)
+                                    Using lw As LameMP3FileWriter = New LameMP3FileWriter(mw, wf, 320)
 
-                                Dim sa As New System.Speech.AudioFormat.SpeechAudioFormatInfo(32000, System.Speech.AudioFormat.AudioBitsPerSample.Sixteen, System.Speech.AudioFormat.AudioChannel.Mono)
-                                svRecord.SetOutputToAudioStream(lw, sa)
+                                        Dim sa As New System.Speech.AudioFormat.SpeechAudioFormatInfo(32000, System.Speech.AudioFormat.AudioBitsPerSample.Sixteen, System.Speech.AudioFormat.AudioChannel.Mono)
+                                        svRecord.SetOutputToAudioStream(lw, sa)
 
-                                svRecord.Speak(Me.RtfTTS.Text)
-                                ' Detach the synthesizer first, then dispose the writer before the
-                                ' file stream, so the last MP3 frames are flushed into a
-                                ' still-open file.
-                                svRecord.SetOutputToNull()
-                                lw.Dispose()
-                                mw.Dispose()
+                                        svRecord.Speak(Me.RtfTTS.Text)
+                                        ' Detach the synthesizer first; the writer is then disposed
+                                        ' before the file stream, so the last MP3 frames are flushed
+                                        ' into a still-open file. Both are released even when
+                                        ' speaking fails.
+                                        svRecord.SetOutputToNull()
+                                    End Using
+                                End Using
                             Case ".wav"
                                 svRecord.SetOutputToWaveFile(sFile, New System.Speech.AudioFormat.SpeechAudioFormatInfo(32000, System.Speech.AudioFormat.AudioBitsPerSample.Sixteen, System.Speech.AudioFormat.AudioChannel.Mono))
                                 svRecord.Speak(Me.RtfTTS.Text)
                         End Select
-                    Else
-                        ' Cancel re-enters the whole routine, so the save dialog reappears until a
-                        ' file is chosen.
-                        Call BtnRecordTTS_Click(Nothing, Nothing)   ' Recurse if user presses cancel in FileSaveDialog
                     End If
                 End With
             Catch ex As Exception
@@ -83,6 +80,8 @@ Partial Public Class FrmMain
 
             Me.Cursor = Cursors.Default
 
+            ' Cancel, or a failure before a file is chosen, leaves the track and the panel as they were.
+            If sFile = "" Then Exit Sub
             Call OpenFileMedia(sFile, MediaType.Audio)
 
             PnlTTSR.Visible = False
@@ -228,15 +227,11 @@ Partial Public Class FrmMain
                             Dim xTemp As XTabSubtitle = CType(ctlChild, XTabSubtitle)
                             If bShift Then
                                 ' Shift-click sets the Off time and a plain click sets the On
-                                ' time. Each of minutes, seconds and milliseconds is compared with
-                                ' its own counterpart field separately.
-                                xTemp.NumSubMnOff.Value = Math.Max(tThePosition.Minutes, xTemp.NumSubMnOn.Value)
-                                xTemp.NumSubScOff.Value = Math.Max(tThePosition.Seconds, xTemp.NumSubScOn.Value)
-                                xTemp.NumSubMsOff.Value = Math.Max(tThePosition.Milliseconds, xTemp.NumSubMsOn.Value)
+                                ' time. The clicked time is compared with the other time as a
+                                ' whole, so Off is never before On.
+                                xTemp.TimeHide = If(tThePosition > xTemp.TimeShow, tThePosition, xTemp.TimeShow)
                             Else
-                                xTemp.NumSubMnOn.Value = Math.Min(tThePosition.Minutes, xTemp.NumSubMnOff.Value)
-                                xTemp.NumSubScOn.Value = Math.Min(tThePosition.Seconds, xTemp.NumSubScOff.Value)
-                                xTemp.NumSubMsOn.Value = Math.Min(tThePosition.Milliseconds, xTemp.NumSubMsOff.Value)
+                                xTemp.TimeShow = If(tThePosition < xTemp.TimeHide, tThePosition, xTemp.TimeHide)
                             End If
                         End If
                     Next
@@ -249,13 +244,9 @@ Partial Public Class FrmMain
                         If TypeOf ctlChild Is XTabImage Then
                             Dim xTemp As XTabImage = CType(ctlChild, XTabImage)
                             If bShift Then
-                                xTemp.NumImgMnOff.Value = Math.Max(tThePosition.Minutes, xTemp.NumImgMnOn.Value)
-                                xTemp.NumImgScOff.Value = Math.Max(tThePosition.Seconds, xTemp.NumImgScOn.Value)
-                                xTemp.NumImgMsOff.Value = Math.Max(tThePosition.Milliseconds, xTemp.NumImgMsOn.Value)
+                                xTemp.TimeHide = If(tThePosition > xTemp.TimeShow, tThePosition, xTemp.TimeShow)
                             Else
-                                xTemp.NumImgMnOn.Value = Math.Min(tThePosition.Minutes, xTemp.NumImgMnOff.Value)
-                                xTemp.NumImgScOn.Value = Math.Min(tThePosition.Seconds, xTemp.NumImgScOff.Value)
-                                xTemp.NumImgMsOn.Value = Math.Min(tThePosition.Milliseconds, xTemp.NumImgMsOff.Value)
+                                xTemp.TimeShow = If(tThePosition < xTemp.TimeHide, tThePosition, xTemp.TimeHide)
                             End If
                         End If
                     Next
@@ -369,11 +360,11 @@ Partial Public Class FrmMain
 
         LblMediaPosition.Text = tpos.ToString(csTime)
 
-        ' When the cursor comes within 100 pixels of the right edge, the panel scrolls on by 350
-        ' pixels.
-        If PicCursor.Location.X > PnlMediaR.Width - 100 Then
+        ' When the cursor comes within 100 pixels of the right edge of a panel that scrolls, the
+        ' panel scrolls on by 350 pixels, no further than its end.
+        If PicCursor.Location.X > PnlMediaR.Width - 100 And PnlMediaR.HorizontalScroll.Visible Then
             With PnlMediaR.HorizontalScroll
-                .Value += 350
+                .Value = Math.Min(.Value + 350, .Maximum)
             End With
         End If
 
@@ -415,9 +406,9 @@ Partial Public Class FrmMain
             mPlayer.Stop()
         End If
 
-        If PicCursor.Location.X > PnlMediaR.Width - 100 Then
+        If PicCursor.Location.X > PnlMediaR.Width - 100 And PnlMediaR.HorizontalScroll.Visible Then
             With PnlMediaR.HorizontalScroll
-                .Value += 350
+                .Value = Math.Min(.Value + 350, .Maximum)
             End With
         End If
 
