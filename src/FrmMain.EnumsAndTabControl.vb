@@ -1,9 +1,5 @@
-Imports Study_RENTELIO_Editor.IO
 Imports LibVLCSharp.Shared
 Imports System.Runtime.InteropServices
-Imports Study_RENTELIO_Editor.Semester
-Imports System.Runtime.Caching
-Imports Study_RENTELIO_Editor.Semester.Course
 
 Partial Public Class FrmMain
     Inherits Form

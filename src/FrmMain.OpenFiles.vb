@@ -3,7 +3,6 @@ Imports System.IO
 Imports System.IO.Compression
 
 Imports System.Xml
-Imports Study_RENTELIO_Editor.Utils
 Imports System.Security.Cryptography
 Imports System.Text.RegularExpressions
 Imports LibVLCSharp.Shared

@@ -7,11 +7,8 @@ Imports System.Security.AccessControl
 Imports System.Threading
 Imports NAudio.Wave.SampleProviders
 Imports System.Management
-Imports System.Speech.Recognition
 Imports System.Speech.Synthesis
 Imports VB = Microsoft.VisualBasic
-Imports Study_RENTELIO_Editor.LibVlcOperations
-Imports XnaFan.ImageComparison
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class FrmMain
