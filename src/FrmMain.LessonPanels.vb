@@ -32,11 +32,11 @@ Partial Public Class FrmMain
           ' Set types not listed here keep their current id.
           Select Case theData(iCurrentLine).sets(index).type
             Case "description"
-              theData(iCurrentLine).sets(index).description.mffset_id = CStr((iCurrentLine - 1))
+              theData(iCurrentLine).sets(index).description.mffset_id = CStr(iCurrentLine - 1)
             Case "textarea"
-              theData(iCurrentLine).sets(index).textarea.mffset_id = CStr((iCurrentLine - 1))
+              theData(iCurrentLine).sets(index).textarea.mffset_id = CStr(iCurrentLine - 1)
             Case "gapfill"
-              theData(iCurrentLine).sets(index).gapfill.mffset_id = CStr((iCurrentLine - 1))
+              theData(iCurrentLine).sets(index).gapfill.mffset_id = CStr(iCurrentLine - 1)
             Case "questions"
               Dim theList As List(Of question) = theData(iCurrentLine).sets(index).questions
               For index2 As Integer = 0 To If(theList Is Nothing, 0, theList.Count) - 1

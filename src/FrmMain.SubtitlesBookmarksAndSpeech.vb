@@ -4,7 +4,6 @@ Imports System.Resources
 Imports System.Speech.Synthesis
 Imports LibVLCSharp.Shared
 Imports NAudio.Wave
-Imports gImage = System.Drawing.Graphics
 
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
@@ -180,7 +179,7 @@ Partial Public Class FrmMain
             }
             With pic
                 'draw sub number
-                Using gPic = gImage.FromImage(.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+                Using gPic = Graphics.FromImage(.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
                     Dim mPoint1 As PointF = gPic.MeasureString(.Tag, mFont1)
                     ' This centres the number at (icon width - text width) / 2, for example (24 - 10)
                     ' / 2 = 7.
@@ -252,9 +251,9 @@ Partial Public Class FrmMain
             .Image = CType(PicSub.Image.Clone, Image),
             .BackColor = Color.Transparent
         }
-        Using gPic = gImage.FromImage(pic.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+        Using gPic = Graphics.FromImage(pic.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
             Dim mPoint1 As PointF = gPic.MeasureString(xSubtitleTab.Text, mFont1)
-            gPic.DrawString(xSubtitleTab.Text, mFont1, brTag, (pic.Width - mPoint1.X) / 2, +CSng(-1))
+            gPic.DrawString(xSubtitleTab.Text, mFont1, brTag, (pic.Width - mPoint1.X) / 2, -1)
         End Using
         pic.Location = New Point(GetXposFromTime(tsStart) + 40 - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, ciSubYPos)
         pic.Cursor = Cursors.Hand
@@ -437,9 +436,9 @@ Partial Public Class FrmMain
             }
             With pic
                 'draw bookmark number
-                Using gPic = gImage.FromImage(.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+                Using gPic = Graphics.FromImage(.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
                     Dim mPoint1 As PointF = gPic.MeasureString(.Tag, mFont1)
-                    gPic.DrawString(.Tag, mFont1, brTag, (.Width - mPoint1.X) / 2, +CSng(1))
+                    gPic.DrawString(.Tag, mFont1, brTag, (.Width - mPoint1.X) / 2, 1)
                 End Using
             End With
             Dim tp As TabPage = TabBookmarks.TabPages(iPos)
@@ -516,10 +515,10 @@ Partial Public Class FrmMain
             .Image = CType(PicBk.Image.Clone, Image),
             .Cursor = Cursors.Hand
         }
-        Using gPic = gImage.FromImage(pic.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+        Using gPic = Graphics.FromImage(pic.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
             gPic.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
             Dim mPoint1 As PointF = gPic.MeasureString(xBookmarkTab.Text, mFont1)
-            gPic.DrawString(xBookmarkTab.Text, mFont1, brTag, (pic.Width - mPoint1.X) / 2, +CSng(1))
+            gPic.DrawString(xBookmarkTab.Text, mFont1, brTag, (pic.Width - mPoint1.X) / 2, 1)
         End Using
         pic.Location = New Point(GetXposFromTime(tsPos) + 40 - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, 40)
         AddHandler pic.MouseClick, AddressOf BookmarksClicked
