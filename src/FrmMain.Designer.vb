@@ -608,7 +608,7 @@ Partial Class FrmMain
         Me.LblDebug.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.LblDebug.Location = New System.Drawing.Point(514, 2)
         Me.LblDebug.Name = "LblDebug"
-        Me.LblDebug.Size = New System.Drawing.Size(18, ciMaxExercises)
+        Me.LblDebug.Size = New System.Drawing.Size(18, 15)
         Me.LblDebug.TabIndex = 1
         Me.LblDebug.Text = "..."
         Me.LblDebug.Visible = False
@@ -622,7 +622,7 @@ Partial Class FrmMain
         '
         'SplContainer
         '
-        Me.SplContainer.BackColor = System.Drawing.Color.FromArgb(3, ciSubYPos, 109)
+        Me.SplContainer.BackColor = System.Drawing.Color.FromArgb(3, 170, 109)
         Me.SplContainer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplContainer.Location = New System.Drawing.Point(0, 32)
         Me.SplContainer.Name = "SplContainer"
@@ -941,7 +941,7 @@ Partial Class FrmMain
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.GrdActQuestions.DefaultCellStyle = DataGridViewCellStyle2
         Me.GrdActQuestions.EnableHeadersVisualStyles = False
-        Me.GrdActQuestions.Location = New System.Drawing.Point(169, ciMaxExercises)
+        Me.GrdActQuestions.Location = New System.Drawing.Point(169, 15)
         Me.GrdActQuestions.MultiSelect = False
         Me.GrdActQuestions.Name = "GrdActQuestions"
         Me.GrdActQuestions.ReadOnly = True
@@ -990,7 +990,7 @@ Partial Class FrmMain
         Me.BtnActQuestionEdit.Location = New System.Drawing.Point(31, 512)
         Me.BtnActQuestionEdit.Name = "BtnActQuestionEdit"
         Me.BtnActQuestionEdit.Size = New System.Drawing.Size(105, 30)
-        Me.BtnActQuestionEdit.TabIndex = ciMaxExercises
+        Me.BtnActQuestionEdit.TabIndex = 15
         Me.BtnActQuestionEdit.Text = "Edit"
         Me.BtnActQuestionEdit.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.BtnActQuestionEdit.UseVisualStyleBackColor = False
@@ -1103,7 +1103,7 @@ Partial Class FrmMain
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.GrdActMatches.DefaultCellStyle = DataGridViewCellStyle4
         Me.GrdActMatches.EnableHeadersVisualStyles = False
-        Me.GrdActMatches.Location = New System.Drawing.Point(169, ciMaxExercises)
+        Me.GrdActMatches.Location = New System.Drawing.Point(169, 15)
         Me.GrdActMatches.MultiSelect = False
         Me.GrdActMatches.Name = "GrdActMatches"
         Me.GrdActMatches.ReadOnly = True
@@ -1263,7 +1263,7 @@ Partial Class FrmMain
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.GrdActChoices.DefaultCellStyle = DataGridViewCellStyle6
         Me.GrdActChoices.EnableHeadersVisualStyles = False
-        Me.GrdActChoices.Location = New System.Drawing.Point(169, ciMaxExercises)
+        Me.GrdActChoices.Location = New System.Drawing.Point(169, 15)
         Me.GrdActChoices.MultiSelect = False
         Me.GrdActChoices.Name = "GrdActChoices"
         Me.GrdActChoices.ReadOnly = True
@@ -1433,7 +1433,7 @@ Partial Class FrmMain
         Me.CmbExStateBegin.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.CmbExStateBegin.FormattingEnabled = True
         Me.CmbExStateBegin.Items.AddRange(New Object() {"0 - No action", "1 - Play", "2 - Record", "3 - Stop", "4 - Pause"})
-        Me.CmbExStateBegin.Location = New System.Drawing.Point(ciSubYPos, 455)
+        Me.CmbExStateBegin.Location = New System.Drawing.Point(170, 455)
         Me.CmbExStateBegin.Name = "CmbExStateBegin"
         Me.CmbExStateBegin.Size = New System.Drawing.Size(121, 23)
         Me.CmbExStateBegin.TabIndex = 18
@@ -1450,7 +1450,7 @@ Partial Class FrmMain
         '
         'NumExDuration
         '
-        Me.NumExDuration.Increment = New Decimal(New Integer() {ciPixPerSec, 0, 0, 0})
+        Me.NumExDuration.Increment = New Decimal(New Integer() {10, 0, 0, 0})
         Me.NumExDuration.Location = New System.Drawing.Point(169, 253)
         Me.NumExDuration.Maximum = New Decimal(New Integer() {3599, 0, 0, 0})
         Me.NumExDuration.Name = "NumExDuration"
@@ -1460,10 +1460,10 @@ Partial Class FrmMain
         '
         'NumExBkStart
         '
-        Me.NumExBkStart.Location = New System.Drawing.Point(ciSubYPos, 415)
+        Me.NumExBkStart.Location = New System.Drawing.Point(170, 415)
         Me.NumExBkStart.Name = "NumExBkStart"
         Me.NumExBkStart.Size = New System.Drawing.Size(120, 23)
-        Me.NumExBkStart.TabIndex = ciMaxExercises
+        Me.NumExBkStart.TabIndex = 15
         Me.NumExBkStart.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'NumExBkEnd
@@ -1497,7 +1497,7 @@ Partial Class FrmMain
         Me.LblExSeconds.AutoSize = True
         Me.LblExSeconds.Location = New System.Drawing.Point(295, 258)
         Me.LblExSeconds.Name = "LblExSeconds"
-        Me.LblExSeconds.Size = New System.Drawing.Size(77, ciMaxExercises)
+        Me.LblExSeconds.Size = New System.Drawing.Size(77, 15)
         Me.LblExSeconds.TabIndex = 11
         Me.LblExSeconds.Text = "No time limit"
         '
@@ -1506,8 +1506,8 @@ Partial Class FrmMain
         Me.LblExEnd.AutoSize = True
         Me.LblExEnd.Location = New System.Drawing.Point(406, 395)
         Me.LblExEnd.Name = "LblExEnd"
-        Me.LblExEnd.Size = New System.Drawing.Size(30, ciMaxExercises)
-        Me.LblExEnd.TabIndex = ciPixPerSec
+        Me.LblExEnd.Size = New System.Drawing.Size(30, 15)
+        Me.LblExEnd.TabIndex = 10
         Me.LblExEnd.Text = "End:"
         '
         'LblExBEgin
@@ -1515,7 +1515,7 @@ Partial Class FrmMain
         Me.LblExBEgin.AutoSize = True
         Me.LblExBEgin.Location = New System.Drawing.Point(166, 395)
         Me.LblExBEgin.Name = "LblExBEgin"
-        Me.LblExBEgin.Size = New System.Drawing.Size(34, ciMaxExercises)
+        Me.LblExBEgin.Size = New System.Drawing.Size(34, 15)
         Me.LblExBEgin.TabIndex = 9
         Me.LblExBEgin.Text = "Start:"
         '
@@ -1785,7 +1785,7 @@ Partial Class FrmMain
         Me.BtnPanelContent.Location = New System.Drawing.Point(2, 2)
         Me.BtnPanelContent.Name = "BtnPanelContent"
         Me.BtnPanelContent.Size = New System.Drawing.Size(115, 30)
-        Me.BtnPanelContent.TabIndex = ciPixPerSec
+        Me.BtnPanelContent.TabIndex = 10
         Me.BtnPanelContent.TabStop = False
         Me.BtnPanelContent.Tag = "7"
         Me.BtnPanelContent.Text = "Content"
@@ -1932,7 +1932,7 @@ Partial Class FrmMain
         Me.PnlImages.Dock = System.Windows.Forms.DockStyle.Top
         Me.PnlImages.Location = New System.Drawing.Point(0, 448)
         Me.PnlImages.Name = "PnlImages"
-        Me.PnlImages.Size = New System.Drawing.Size(1124, ciPanelStd)
+        Me.PnlImages.Size = New System.Drawing.Size(1124, 150)
         Me.PnlImages.TabIndex = 2
         '
         'PnlImagesR
@@ -1941,7 +1941,7 @@ Partial Class FrmMain
         Me.PnlImagesR.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PnlImagesR.Location = New System.Drawing.Point(120, 0)
         Me.PnlImagesR.Name = "PnlImagesR"
-        Me.PnlImagesR.Size = New System.Drawing.Size(1004, ciPanelStd)
+        Me.PnlImagesR.Size = New System.Drawing.Size(1004, 150)
         Me.PnlImagesR.TabIndex = 1
         '
         'TabImages
@@ -1971,7 +1971,7 @@ Partial Class FrmMain
         Me.PnlImagesL.Dock = System.Windows.Forms.DockStyle.Left
         Me.PnlImagesL.Location = New System.Drawing.Point(0, 0)
         Me.PnlImagesL.Name = "PnlImagesL"
-        Me.PnlImagesL.Size = New System.Drawing.Size(120, ciPanelStd)
+        Me.PnlImagesL.Size = New System.Drawing.Size(120, 150)
         Me.PnlImagesL.TabIndex = 0
         '
         'BtnPanelImages
@@ -1984,7 +1984,7 @@ Partial Class FrmMain
         Me.BtnPanelImages.Location = New System.Drawing.Point(2, 2)
         Me.BtnPanelImages.Name = "BtnPanelImages"
         Me.BtnPanelImages.Size = New System.Drawing.Size(115, 30)
-        Me.BtnPanelImages.TabIndex = ciPixPerSec
+        Me.BtnPanelImages.TabIndex = 10
         Me.BtnPanelImages.TabStop = False
         Me.BtnPanelImages.Tag = "2"
         Me.BtnPanelImages.Text = "Images"
@@ -2156,7 +2156,7 @@ Partial Class FrmMain
         Me.BtnRtfStrike.Location = New System.Drawing.Point(182, 2)
         Me.BtnRtfStrike.Name = "BtnRtfStrike"
         Me.BtnRtfStrike.Size = New System.Drawing.Size(28, 28)
-        Me.BtnRtfStrike.TabIndex = ciMaxExercises
+        Me.BtnRtfStrike.TabIndex = 15
         Me.BtnRtfStrike.Text = " "
         Me.BtnRtfStrike.UseVisualStyleBackColor = False
         '
@@ -2218,7 +2218,7 @@ Partial Class FrmMain
         Me.BtnRtfSizePlus.Location = New System.Drawing.Point(472, 2)
         Me.BtnRtfSizePlus.Name = "BtnRtfSizePlus"
         Me.BtnRtfSizePlus.Size = New System.Drawing.Size(28, 28)
-        Me.BtnRtfSizePlus.TabIndex = ciPixPerSec
+        Me.BtnRtfSizePlus.TabIndex = 10
         Me.BtnRtfSizePlus.Tag = "0"
         Me.BtnRtfSizePlus.Text = " "
         Me.BtnRtfSizePlus.UseVisualStyleBackColor = False
@@ -2386,7 +2386,7 @@ Partial Class FrmMain
         Me.BtnRtfImport.Location = New System.Drawing.Point(2, 35)
         Me.BtnRtfImport.Name = "BtnRtfImport"
         Me.BtnRtfImport.Size = New System.Drawing.Size(115, 30)
-        Me.BtnRtfImport.TabIndex = ciMaxExercises
+        Me.BtnRtfImport.TabIndex = 15
         Me.BtnRtfImport.Text = "Import"
         Me.BtnRtfImport.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.BtnRtfImport.UseVisualStyleBackColor = False
@@ -2498,7 +2498,7 @@ Partial Class FrmMain
         Me.LblGenderTTS.Location = New System.Drawing.Point(703, 82)
         Me.LblGenderTTS.Name = "LblGenderTTS"
         Me.LblGenderTTS.Size = New System.Drawing.Size(175, 18)
-        Me.LblGenderTTS.TabIndex = ciPixPerSec
+        Me.LblGenderTTS.TabIndex = 10
         Me.LblGenderTTS.Text = "Gender"
         Me.LblGenderTTS.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
@@ -2678,7 +2678,7 @@ Partial Class FrmMain
         Me.BtnPanelTTS.Location = New System.Drawing.Point(2, 2)
         Me.BtnPanelTTS.Name = "BtnPanelTTS"
         Me.BtnPanelTTS.Size = New System.Drawing.Size(115, 30)
-        Me.BtnPanelTTS.TabIndex = ciPixPerSec
+        Me.BtnPanelTTS.TabIndex = 10
         Me.BtnPanelTTS.TabStop = False
         Me.BtnPanelTTS.Tag = "5"
         Me.BtnPanelTTS.Text = "TTS"
@@ -2759,7 +2759,7 @@ Partial Class FrmMain
         Me.LblMediaFilename.AutoSize = True
         Me.LblMediaFilename.Location = New System.Drawing.Point(5, 8)
         Me.LblMediaFilename.Name = "LblMediaFilename"
-        Me.LblMediaFilename.Size = New System.Drawing.Size(28, ciMaxExercises)
+        Me.LblMediaFilename.Size = New System.Drawing.Size(28, 15)
         Me.LblMediaFilename.TabIndex = 0
         Me.LblMediaFilename.Text = "File:"
         '
@@ -2768,7 +2768,7 @@ Partial Class FrmMain
         Me.TxtMediaFilename.AutoSize = True
         Me.TxtMediaFilename.Location = New System.Drawing.Point(70, 8)
         Me.TxtMediaFilename.Name = "TxtMediaFilename"
-        Me.TxtMediaFilename.Size = New System.Drawing.Size(12, ciMaxExercises)
+        Me.TxtMediaFilename.Size = New System.Drawing.Size(12, 15)
         Me.TxtMediaFilename.TabIndex = 8
         Me.TxtMediaFilename.Text = "-"
         '
@@ -2779,7 +2779,7 @@ Partial Class FrmMain
         Me.PicPause.Name = "PicPause"
         Me.PicPause.Size = New System.Drawing.Size(24, 24)
         Me.PicPause.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
-        Me.PicPause.TabIndex = ciPixPerSec
+        Me.PicPause.TabIndex = 10
         Me.PicPause.TabStop = False
         Me.PicPause.Visible = False
         '
@@ -2799,7 +2799,7 @@ Partial Class FrmMain
         Me.PicCursor.Image = CType(resources.GetObject("PicCursor.Image"), System.Drawing.Image)
         Me.PicCursor.Location = New System.Drawing.Point(335, 8)
         Me.PicCursor.Name = "PicCursor"
-        Me.PicCursor.Size = New System.Drawing.Size(14, ciPixPerSec)
+        Me.PicCursor.Size = New System.Drawing.Size(14, 10)
         Me.PicCursor.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         Me.PicCursor.TabIndex = 7
         Me.PicCursor.TabStop = False
@@ -2946,8 +2946,8 @@ Partial Class FrmMain
         Me.LblZoomX4.ForeColor = System.Drawing.Color.White
         Me.LblZoomX4.Location = New System.Drawing.Point(96, 181)
         Me.LblZoomX4.Name = "LblZoomX4"
-        Me.LblZoomX4.Size = New System.Drawing.Size(ciPixPerSec, 12)
-        Me.LblZoomX4.TabIndex = ciMaxExercises
+        Me.LblZoomX4.Size = New System.Drawing.Size(10, 12)
+        Me.LblZoomX4.TabIndex = 15
         Me.LblZoomX4.Text = "4"
         '
         'LblZoomX2
@@ -2968,7 +2968,7 @@ Partial Class FrmMain
         Me.LblZoom1.ForeColor = System.Drawing.Color.White
         Me.LblZoom1.Location = New System.Drawing.Point(56, 181)
         Me.LblZoom1.Name = "LblZoom1"
-        Me.LblZoom1.Size = New System.Drawing.Size(ciPixPerSec, 12)
+        Me.LblZoom1.Size = New System.Drawing.Size(10, 12)
         Me.LblZoom1.TabIndex = 13
         Me.LblZoom1.Text = "1"
         '
@@ -3017,7 +3017,7 @@ Partial Class FrmMain
         Me.BtnAudioPlay.Location = New System.Drawing.Point(2, 80)
         Me.BtnAudioPlay.Name = "BtnAudioPlay"
         Me.BtnAudioPlay.Size = New System.Drawing.Size(115, 30)
-        Me.BtnAudioPlay.TabIndex = ciPixPerSec
+        Me.BtnAudioPlay.TabIndex = 10
         Me.BtnAudioPlay.Text = "Play"
         Me.BtnAudioPlay.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.BtnAudioPlay.UseVisualStyleBackColor = False
@@ -3051,13 +3051,13 @@ Partial Class FrmMain
         '
         'TmrAudio
         '
-        Me.TmrAudio.Interval = ciPanelStd
+        Me.TmrAudio.Interval = 150
         '
         'PopRoot
         '
         Me.PopRoot.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PopRootExerciseAdd})
         Me.PopRoot.Name = "PopRoot"
-        Me.PopRoot.Size = New System.Drawing.Size(ciPanelStd, 34)
+        Me.PopRoot.Size = New System.Drawing.Size(150, 34)
         '
         'PopRootExerciseAdd
         '

@@ -10,11 +10,7 @@ Partial Public Class FrmMain
     Public cGrayLight As Color = Color.WhiteSmoke
     Public cGrayPridelio As Color = Color.FromArgb(201, 202, 200)
     Public cGreen As Color = Color.LightGreen
-    ''' <summary>
-    ''' The green channel is ciSubYPos (170), so changing that constant also changes this colour. A
-    ''' value above 255 would make Color.FromArgb throw while the form is being constructed.
-    ''' </summary>
-    Public cGreenPridelio As Color = Color.FromArgb(3, ciSubYPos, 109)
+    Public cGreenPridelio As Color = Color.FromArgb(3, 170, 109)
     Public cModified As Color = Color.LightCoral
     Public cDelete As Color = Color.LightCoral
     Public cTagsColor As Color = Color.DarkOrange

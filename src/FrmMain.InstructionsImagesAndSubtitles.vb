@@ -521,7 +521,7 @@ Partial Public Class FrmMain
             .FlatStyle = FlatStyle.Flat,
             .Location = New System.Drawing.Point(708, 23),
             .Name = "btnImageDelete",
-            .Size = New System.Drawing.Point(ciPanelStd, 23),
+            .Size = New System.Drawing.Point(150, 23),
             .Tag = Tb.Text,
             .Text = Localize("btnDelete", "Delete")
         }

@@ -279,7 +279,7 @@ Partial Public Class FrmMain
         Dim btn As New Button With {
             .BackColor = cDelete,
             .FlatStyle = FlatStyle.Flat,
-            .Size = New Point(ciPanelStd, 23),
+            .Size = New Point(150, 23),
             .Text = _resourceManager.GetString("btnDelete"),
             .Name = "btnImageDelete",
             .Location = New Point(708, 23),
@@ -528,7 +528,7 @@ Partial Public Class FrmMain
         Dim btn As New Button With {
             .BackColor = cDelete,
             .FlatStyle = FlatStyle.Flat,
-            .Size = New Point(ciPanelStd, 23),
+            .Size = New Point(150, 23),
             .Text = _resourceManager.GetString("btnDelete"),
             .Name = "btnBookmarkDelete",
             .Location = New Point(708, 25),
