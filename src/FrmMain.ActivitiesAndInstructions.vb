@@ -534,7 +534,7 @@ Partial Public Class FrmMain
         ' Any height other than the expanded one counts as collapsed, so the next click expands
         ' the panel.
         If PnlInstructions.Height = ciPanelLge Then
-            PnlInstructions.Height = 32
+            PnlInstructions.Height = ciPanelMin
             PnlInstructionsR.Visible = False
         Else
             PnlInstructions.Height = ciPanelLge

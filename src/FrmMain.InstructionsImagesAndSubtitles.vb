@@ -103,7 +103,7 @@ Partial Public Class FrmMain
     End Sub
     Private Sub BtnRtfOK_Click(sender As Object, e As EventArgs) Handles BtnRtfOK.Click
         PnlInstructionsR.Visible = False
-        PnlInstructions.Height = 32
+        PnlInstructions.Height = ciPanelMin
     End Sub
     Private Sub BtnRtfSaveAs_Click(sender As Object, e As EventArgs) Handles BtnRtfSaveAs.Click
         Dim MySV As SaveFileDialog = New SaveFileDialog
@@ -256,7 +256,7 @@ Partial Public Class FrmMain
                         ' Centres the cursor on the time, with the same 40 pixel offset and scroll
                         ' correction as the markers. For example, x 200, scroll 50 and cursor
                         ' width 10 give 40 + 200 - 50 - 5 = 185.
-                        PicCursor.Location = New Point(40 + GetXposFromTime(Pk.TimeShow) - Me.PnlMediaR.HorizontalScroll.Value - PicCursor.Width / 2, ciCursorYPos)
+                        PicCursor.Location = New Point(ciMargin + GetXposFromTime(Pk.TimeShow) - Me.PnlMediaR.HorizontalScroll.Value - PicCursor.Width / 2, ciCursorYPos)
                         Exit For
                     End If
                 Next
@@ -356,14 +356,14 @@ Partial Public Class FrmMain
             If MyControl.Name = sCheck1 Then
                 ' The picture is centred on the show time. The label starts at the show time and
                 ' sits 7 pixels lower (212 against 205).
-                MyControl.Location = New Point(GetXposFromTime(tTimeOn) - MyControl.Width / 2 - Me.PnlMediaR.HorizontalScroll.Value + 40, ciImgYPos)
+                MyControl.Location = New Point(GetXposFromTime(tTimeOn) - MyControl.Width / 2 - Me.PnlMediaR.HorizontalScroll.Value + ciMargin, ciImgYPos)
                 Exit For
             End If
         Next
         For iPos = 0 To PnlMediaR.Controls.Count - 1
             Dim MyControl As Control = PnlMediaR.Controls(iPos)
             If MyControl.Name = sCheck2 Then
-                MyControl.Location = New Point(GetXposFromTime(tTimeOn) - Me.PnlMediaR.HorizontalScroll.Value + 40, 212)
+                MyControl.Location = New Point(GetXposFromTime(tTimeOn) - Me.PnlMediaR.HorizontalScroll.Value + ciMargin, 212)
                 ' Label width is the span in pixels. For example, show at x 100 and hide at x 160
                 ' give a width of 60.
                 MyControl.Size = New Point(GetXposFromTime(tTimeOff) - GetXposFromTime(tTimeOn), MyControl.Height)
@@ -430,8 +430,8 @@ Partial Public Class FrmMain
                     Dim ts2 As TimeSpan = xImg.TimeHide
                     With sText
                         .Text = Path.GetFileNameWithoutExtension(xImg.Fullname)
-                        PB.Location = New Point(GetXposFromTime(ts1) + 40 - Me.PnlMediaR.HorizontalScroll.Value - (PB.Width / 2), ciImgYPos)
-                        .Location = New Point(GetXposFromTime(ts1) - Me.PnlMediaR.HorizontalScroll.Value + 40, 212)
+                        PB.Location = New Point(GetXposFromTime(ts1) + ciMargin - Me.PnlMediaR.HorizontalScroll.Value - (PB.Width / 2), ciImgYPos)
+                        .Location = New Point(GetXposFromTime(ts1) - Me.PnlMediaR.HorizontalScroll.Value + ciMargin, 212)
                         .Size = New Point(GetXposFromTime(ts2) - GetXposFromTime(ts1), xPos.Height)
                         ' Controls are added only for tabs that hold an XTabImage. A tab without
                         ' one gets no marker.
@@ -493,7 +493,7 @@ Partial Public Class FrmMain
         brTag.Dispose()
         font__1.Dispose()
         g.Dispose()
-        PB.Location = New Point(GetXposFromTime(tsStart) + 40 - Me.PnlMediaR.HorizontalScroll.Value - PB.Width / 2, ciImgYPos)
+        PB.Location = New Point(GetXposFromTime(tsStart) + ciMargin - Me.PnlMediaR.HorizontalScroll.Value - PB.Width / 2, ciImgYPos)
         PB.Cursor = Cursors.Hand
         AddHandler PB.MouseClick, AddressOf ImagesClicked
         Me.PnlMediaR.Controls.Add(PB)
@@ -501,7 +501,7 @@ Partial Public Class FrmMain
         Dim TB1 As New TextBox With {
             .Name = "xImgTxt" & Tb.Text,
             .Tag = Tb.Text,
-            .Location = New Point(GetXposFromTime(tsStart) - Me.PnlMediaR.HorizontalScroll.Value + 40, 212),
+            .Location = New Point(GetXposFromTime(tsStart) - Me.PnlMediaR.HorizontalScroll.Value + ciMargin, 212),
             .Width = GetXposFromTime(tsEnd) - GetXposFromTime(tsStart),
             .BackColor = Color.LavenderBlush,
             .Cursor = Cursors.Hand,
@@ -643,7 +643,7 @@ Partial Public Class FrmMain
                                 mPlayer.Time = Pk.TimeShow.TotalMilliseconds
                         End Select
                         ' The cursor is placed with the same formula as in ImagesClicked.
-                        PicCursor.Location = New Point(40 + GetXposFromTime(Pk.TimeShow) - Me.PnlMediaR.HorizontalScroll.Value - PicCursor.Width / 2, ciCursorYPos)
+                        PicCursor.Location = New Point(ciMargin + GetXposFromTime(Pk.TimeShow) - Me.PnlMediaR.HorizontalScroll.Value - PicCursor.Width / 2, ciCursorYPos)
                         Exit For
                     End If
                 Next

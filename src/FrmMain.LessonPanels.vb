@@ -208,14 +208,14 @@ Partial Public Class FrmMain
 
   Private Sub BtnPanelContent_Click(sender As Object, e As EventArgs) Handles BtnPanelContent.Click
 
-    ' 32 is the collapsed width. The right panel is hidden before shrinking and shown after
-    ' widening.
-    If SplContainer.SplitterDistance = 32 Then
+    ' ciSplitterMin is the collapsed width. The right panel is hidden before shrinking and shown
+    ' after widening.
+    If SplContainer.SplitterDistance = ciSplitterMin Then
       SplContainer.SplitterDistance = ciSplitterMax
       PnlContentExerciseR.Visible = True
     Else
       PnlContentExerciseR.Visible = False
-      SplContainer.SplitterDistance = 32
+      SplContainer.SplitterDistance = ciSplitterMin
     End If
 
   End Sub
@@ -228,13 +228,13 @@ Partial Public Class FrmMain
     Select Case sender.tag
       Case 2 'it's images
         If PnlImages.Height = ciPanelStd Then
-          PnlImages.Height = 32
+          PnlImages.Height = ciPanelMin
           PnlImagesR.Visible = False
           vtActiveTags = VisibleTag.None
         Else
-          PnlBookmarks.Height = 32
+          PnlBookmarks.Height = ciPanelMin
           PnlBookmarksR.Visible = False
-          PnlSubtitles.Height = 32
+          PnlSubtitles.Height = ciPanelMin
           PnlSubtitlesR.Visible = False
           PnlImages.Height = ciPanelStd
           PnlImagesR.Visible = True
@@ -242,29 +242,29 @@ Partial Public Class FrmMain
         End If
       Case 3 'it's subtitles
         If PnlSubtitles.Height = ciPanelStd Then
-          PnlSubtitles.Height = 32
+          PnlSubtitles.Height = ciPanelMin
           PnlSubtitlesR.Visible = False
           vtActiveTags = VisibleTag.None
         Else
-          PnlBookmarks.Height = 32
+          PnlBookmarks.Height = ciPanelMin
           PnlBookmarksR.Visible = False
           PnlSubtitles.Height = ciPanelStd
           PnlSubtitlesR.Visible = True
-          PnlImages.Height = 32
+          PnlImages.Height = ciPanelMin
           PnlImagesR.Visible = False
           vtActiveTags = VisibleTag.Subtitles
         End If
       Case 4 'it's bookmarks
         If PnlBookmarks.Height = ciPanelStd Then
-          PnlBookmarks.Height = 32
+          PnlBookmarks.Height = ciPanelMin
           PnlBookmarksR.Visible = False
           vtActiveTags = VisibleTag.None
         Else
           PnlBookmarks.Height = ciPanelStd
           PnlBookmarksR.Visible = True
-          PnlSubtitles.Height = 32
+          PnlSubtitles.Height = ciPanelMin
           PnlSubtitlesR.Visible = False
-          PnlImages.Height = 32
+          PnlImages.Height = ciPanelMin
           PnlImagesR.Visible = False
           vtActiveTags = VisibleTag.Bookmarks
         End If
@@ -453,7 +453,7 @@ Partial Public Class FrmMain
   Private Sub TxtRootName_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtRootName.KeyPress
     ' Enter acts as the OK button. Setting Handled stops the default key processing. The OK
     ' handler does not use its arguments, so Nothing is passed.
-    If e.KeyChar = Chr(13) Then
+    If e.KeyChar = ControlChars.Cr Then
       e.Handled = True
       BtnRootValid_Click(Nothing, Nothing)
     End If
@@ -524,7 +524,7 @@ Partial Public Class FrmMain
   End Sub
 
   Private Sub TxtExTitle_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtExTitle.KeyPress
-    If e.KeyChar = Chr(13) Then
+    If e.KeyChar = ControlChars.Cr Then
       e.Handled = True
       BtnExOK_Click(Nothing, Nothing)
     End If

@@ -377,7 +377,7 @@ Partial Public Class FrmMain
     Private Sub MnuContentExercise_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuContentExercise.Click
         If PnlMedia.Visible = True Then
             ' This shrinks the media panel to a 32-pixel strip rather than hiding it.
-            PnlMedia.Height = 32
+            PnlMedia.Height = ciPanelMin
             PnlMediaR.Visible = False
         End If
 

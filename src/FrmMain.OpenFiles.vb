@@ -123,7 +123,7 @@ Partial Public Class FrmMain
 
                 ' This centres the cursor image horizontally on x = 40, matching the zero position
                 ' shown above.
-                PicCursor.Location = New Point(40 - PicCursor.Width / 2, ciCursorYPos)
+                PicCursor.Location = New Point(ciMargin - PicCursor.Width / 2, ciCursorYPos)
                 PicCursor.Visible = True
             Case MediaType.Video
                 ' Set the content of the media panel
@@ -174,7 +174,7 @@ Partial Public Class FrmMain
 
                 UpdateGraphField()
 
-                PicCursor.Location = New Point(40 - PicCursor.Width / 2, ciCursorYPos)
+                PicCursor.Location = New Point(ciMargin - PicCursor.Width / 2, ciCursorYPos)
                 PicCursor.Visible = True
 
                 PnlVideo.Height = ciPanelLge

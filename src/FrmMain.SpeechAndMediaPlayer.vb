@@ -85,7 +85,7 @@ Partial Public Class FrmMain
             Call OpenFileMedia(sFile, MediaType.Audio)
 
             PnlTTSR.Visible = False
-            PnlTTS.Height = 32
+            PnlTTS.Height = ciPanelMin
             PnlTTS.Visible = False
         End If
     End Sub
@@ -158,11 +158,11 @@ Partial Public Class FrmMain
     Private Sub BtnPanelMedia_Click(sender As Object, e As EventArgs) Handles BtnPanelMedia.Click
         If PnlMedia.Height = ciPanelLge Then
             PnlVideo.Visible = False
-            PnlMedia.Height = 32
+            PnlMedia.Height = ciPanelMin
             PnlMediaR.Visible = False
         Else
             ' The video panel is shown only for video media. Height toggles between ciPanelLge and
-            ' the collapsed 32.
+            ' the collapsed ciPanelMin.
             PnlVideo.Visible = TypeOfMedia = MediaType.Video
             PnlMedia.Height = ciPanelLge
 
@@ -178,7 +178,7 @@ Partial Public Class FrmMain
 
         ' Forty pixels of left margin come off before unzooming. At iZoom 2, a click at X 140
         ' gives tPos 50, which is 5 s at ten units per second.
-        Dim tPos As Integer = (e.X - 40) / iZoom
+        Dim tPos As Integer = (e.X - ciMargin) / iZoom
 
 
         If tPos < 0 Then
@@ -255,7 +255,7 @@ Partial Public Class FrmMain
             Case VisibleTag.None
                 ' Cursor X is the time position plus the 40 pixel margin, less the current scroll
                 ' offset, centred on the cursor image.
-                PicCursor.Location = New Point(Me.GetXposFromTime(tThePosition) + 40 - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
+                PicCursor.Location = New Point(Me.GetXposFromTime(tThePosition) + ciMargin - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
 
                 If Me.TypeOfMedia = MediaType.Audio Then
                     auReader.CurrentTime = tThePosition
@@ -290,7 +290,7 @@ Partial Public Class FrmMain
         Select Case TypeOfMedia
             Case MediaType.Audio
                 Try
-                    PicCursor.Location = New Point(Me.GetXposFromTime(auReader.CurrentTime) + 40 - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
+                    PicCursor.Location = New Point(Me.GetXposFromTime(auReader.CurrentTime) + ciMargin - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
                 Catch ex As Exception
                     If bDebugMode Then LblDebug.Text = ex.ToString
                 End Try
@@ -321,7 +321,7 @@ Partial Public Class FrmMain
         auWaveOut.Stop()
         BtnAudioPlay.Image = PicPlay.Image
 
-        PicCursor.Location = New Point(40 - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
+        PicCursor.Location = New Point(ciMargin - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
         LblMediaPosition.Text = TimeSpan.Zero.ToString(csTime)
         PnlMediaR.HorizontalScroll.Value = 0
     End Sub
@@ -332,7 +332,7 @@ Partial Public Class FrmMain
 
     Private Sub NumExtraTime_KeyDown(sender As Object, e As KeyEventArgs) Handles NumExtraTime.KeyDown
         ' Enter applies the value at once. Suppressing the key stops it reaching the control.
-        If e.KeyValue = 13 Then
+        If e.KeyValue = Keys.Enter Then
             Call NumExtraTime_ValueChanged(Nothing, Nothing)
             e.SuppressKeyPress = True
         End If
@@ -368,7 +368,7 @@ Partial Public Class FrmMain
             End With
         End If
 
-        PicCursor.Location = New Point(Me.GetXposFromTime(tpos) + 40 - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
+        PicCursor.Location = New Point(Me.GetXposFromTime(tpos) + ciMargin - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
     End Sub
 
     Private Sub BtnVideoPlay_Click(sender As Object, e As EventArgs) Handles BtnVideoPlay.Click
@@ -392,7 +392,7 @@ Partial Public Class FrmMain
         TmrVideo.Stop()
         mPlayer.Stop()
         BtnVideoPlay.Image = PicPlay.Image
-        PicCursor.Location = New Point(40 - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
+        PicCursor.Location = New Point(ciMargin - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
         LblMediaPosition.Text = TimeSpan.Zero.ToString(csTime)
     End Sub
 
@@ -413,7 +413,7 @@ Partial Public Class FrmMain
         End If
 
         LblMediaPosition.Text = tCurrent.ToString(csTime)
-        PicCursor.Location = New Point(Me.GetXposFromTime(tCurrent) + 40 - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
+        PicCursor.Location = New Point(Me.GetXposFromTime(tCurrent) + ciMargin - PnlMediaR.HorizontalScroll.Value - (PicCursor.Width / 2), ciCursorYPos)
     End Sub
 
     Private Sub AddImagesToInclude(sText)

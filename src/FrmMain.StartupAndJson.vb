@@ -248,7 +248,7 @@ Partial Public Class FrmMain
         SplContainer.Panel1Collapsed = True
         ' -- Manage PnlExercise instances
         PnlRoot.Size = New Point(wContentPanels, hContentPanels)
-        PnlRoot.Location = New Point(xContentPanels, 0)
+        PnlRoot.Location = New Point(xContentPanels, yContentPanels)
         PanExercise.Size = PnlRoot.Size
         PanExercise.Location = PnlRoot.Location
         PnlActivities.Size = PnlRoot.Size

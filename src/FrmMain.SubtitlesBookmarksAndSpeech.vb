@@ -135,7 +135,7 @@ Partial Public Class FrmMain
                 ' Panel x is the timeline x plus the 40 margin minus the horizontal scroll, less
                 ' half the icon width to centre the icon on the start time. For example, with
                 ' timeline x 200, scroll 50 and icon width 20: 200 - 10 - 50 + 40 = 180.
-                oItem.Location = New Point(GetXposFromTime(tTimeOn) - oItem.Width / 2 - PnlMediaR.HorizontalScroll.Value + 40, ciSubYPos)
+                oItem.Location = New Point(GetXposFromTime(tTimeOn) - oItem.Width / 2 - PnlMediaR.HorizontalScroll.Value + ciMargin, ciSubYPos)
                 Exit For
             End If
         Next
@@ -143,7 +143,7 @@ Partial Public Class FrmMain
         For iPos = 0 To PnlMediaR.Controls.Count - 1
             Dim oItem As Control = PnlMediaR.Controls(iPos)
             If oItem.Name = sText Then
-                oItem.Location = New Point(GetXposFromTime(tTimeOn) - PnlMediaR.HorizontalScroll.Value + 40, ciSubYPos + 7)
+                oItem.Location = New Point(GetXposFromTime(tTimeOn) - PnlMediaR.HorizontalScroll.Value + ciMargin, ciSubYPos + 7)
                 ' The width spans start to end on the timeline, so the text box shows how long the
                 ' subtitle stays on screen.
                 oItem.Size = New Point(GetXposFromTime(tTimeOff) - GetXposFromTime(tTimeOn), oItem.Height)
@@ -206,8 +206,8 @@ Partial Public Class FrmMain
                     Dim tsOff As TimeSpan = oSub.TimeHide
                     txt.Text = oSub.TxtSubtitle.Text
                     'also update sub pic location and sub textbox loc and size
-                    pic.Location = New Point(GetXposFromTime(tsOn) + 40 - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, ciSubYPos)
-                    txt.Location = New Point(GetXposFromTime(tsOn) - PnlMediaR.HorizontalScroll.Value + 40, ciSubYPos + 7)
+                    pic.Location = New Point(GetXposFromTime(tsOn) + ciMargin - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, ciSubYPos)
+                    txt.Location = New Point(GetXposFromTime(tsOn) - PnlMediaR.HorizontalScroll.Value + ciMargin, ciSubYPos + 7)
                     txt.Size = New Point(GetXposFromTime(tsOff) - GetXposFromTime(tsOn), oItem.Height)
                 End If
             Next
@@ -255,7 +255,7 @@ Partial Public Class FrmMain
             Dim mPoint1 As PointF = gPic.MeasureString(xSubtitleTab.Text, mFont1)
             gPic.DrawString(xSubtitleTab.Text, mFont1, brTag, (pic.Width - mPoint1.X) / 2, -1)
         End Using
-        pic.Location = New Point(GetXposFromTime(tsStart) + 40 - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, ciSubYPos)
+        pic.Location = New Point(GetXposFromTime(tsStart) + ciMargin - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, ciSubYPos)
         pic.Cursor = Cursors.Hand
         AddHandler pic.MouseClick, AddressOf SubtitlesClicked
         PnlMediaR.Controls.Add(pic)
@@ -264,7 +264,7 @@ Partial Public Class FrmMain
             .Name = "xSubTxt" & xSubtitleTab.Text,
             .Tag = xSubtitleTab.Text,
             .Width = GetXposFromTime(newTab.TimeHide) - GetXposFromTime(tsStart),
-            .Location = New Point(GetXposFromTime(tsStart) + 40 - PnlMediaR.HorizontalScroll.Value, ciSubYPos + 7),
+            .Location = New Point(GetXposFromTime(tsStart) + ciMargin - PnlMediaR.HorizontalScroll.Value, ciSubYPos + 7),
             .Text = "...",
             .BackColor = Color.AliceBlue,
             .ReadOnly = True,
@@ -362,7 +362,7 @@ Partial Public Class FrmMain
                     End Select
                     ' The cursor uses the same 40 margin and scroll offset as the icons, so it
                     ' lands on the bookmark icon.
-                    PicCursor.Location = New Point(40 + GetXposFromTime(oBookmark.Time) - PnlMediaR.HorizontalScroll.Value - PicCursor.Width / 2, ciCursorYPos)
+                    PicCursor.Location = New Point(ciMargin + GetXposFromTime(oBookmark.Time) - PnlMediaR.HorizontalScroll.Value - PicCursor.Width / 2, ciCursorYPos)
                     Exit Sub
                 End If
             Next
@@ -398,8 +398,8 @@ Partial Public Class FrmMain
         For iPos As Integer = 0 To PnlMediaR.Controls.Count - 1
             Dim oItem As Control = PnlMediaR.Controls(iPos)
             If oItem.Name = sTag Then
-                ' Bookmark icons sit on a fixed row at y 40, above the subtitle row at ciSubYPos.
-                oItem.Location = New Point(GetXposFromTime(newTime) - oItem.Width / 2 - PnlMediaR.HorizontalScroll.Value + 40, 40)
+                ' Bookmark icons sit on a fixed row at ciBmkYPos, above the subtitle row at ciSubYPos.
+                oItem.Location = New Point(GetXposFromTime(newTime) - oItem.Width / 2 - PnlMediaR.HorizontalScroll.Value + ciMargin, ciBmkYPos)
             End If
         Next
     End Sub
@@ -446,7 +446,7 @@ Partial Public Class FrmMain
                 Dim oItem As Control = tp.Controls(jPos)
                 If TypeOf oItem Is XTabBookmark Then
                     Dim tts As TimeSpan = CType(oItem, XTabBookmark).Time
-                    pic.Location = New Point(GetXposFromTime(tts) + 40 - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, 40)
+                    pic.Location = New Point(GetXposFromTime(tts) + ciMargin - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, ciBmkYPos)
                     AddHandler pic.MouseClick, AddressOf BookmarksClicked
                     PnlMediaR.Controls.Add(pic)
                     pic.BringToFront()
@@ -520,7 +520,7 @@ Partial Public Class FrmMain
             Dim mPoint1 As PointF = gPic.MeasureString(xBookmarkTab.Text, mFont1)
             gPic.DrawString(xBookmarkTab.Text, mFont1, brTag, (pic.Width - mPoint1.X) / 2, 1)
         End Using
-        pic.Location = New Point(GetXposFromTime(tsPos) + 40 - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, 40)
+        pic.Location = New Point(GetXposFromTime(tsPos) + ciMargin - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, ciBmkYPos)
         AddHandler pic.MouseClick, AddressOf BookmarksClicked
         PnlMediaR.Controls.Add(pic)
         pic.BringToFront()
@@ -546,7 +546,7 @@ Partial Public Class FrmMain
     Private Sub BtnPanelTTS_Click(sender As Object, e As EventArgs) Handles BtnPanelTTS.Click
         'toggle tts panel
         If PnlTTS.Height = ciPanelMed Then
-            PnlTTS.Height = 32
+            PnlTTS.Height = ciPanelMin
             PnlTTSR.Visible = False
         Else
             PnlTTS.Height = ciPanelMed

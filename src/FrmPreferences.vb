@@ -2,8 +2,8 @@ Public Class FrmPreferences
     Private Sub FrmPreferences_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             ' CStr of Nothing gives an empty string when the key or value is absent.
-            TxtExerciseCopyright.Text = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\zallevel\Study RENTELIO Editor\", "Copyright", Nothing))
-            CmbExerciseLanguage.Text = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\zallevel\Study RENTELIO Editor\", "Culture", Nothing))
+            TxtExerciseCopyright.Text = CStr(Microsoft.Win32.Registry.GetValue(FrmMain.csRoot, "Copyright", Nothing))
+            CmbExerciseLanguage.Text = CStr(Microsoft.Win32.Registry.GetValue(FrmMain.csRoot, "Culture", Nothing))
 
             'adapt the font sample to the settings
             My.Settings.Reload()
@@ -90,8 +90,8 @@ Public Class FrmPreferences
 
         Try
             'display values come from registry
-            Call Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\Software\zallevel\Study RENTELIO Editor\", "Copyright", TxtExerciseCopyright.Text)
-            Call Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\Software\zallevel\Study RENTELIO Editor\", "Culture", CmbExerciseLanguage.Text)
+            Call Microsoft.Win32.Registry.SetValue(FrmMain.csRoot, "Copyright", TxtExerciseCopyright.Text)
+            Call Microsoft.Win32.Registry.SetValue(FrmMain.csRoot, "Culture", CmbExerciseLanguage.Text)
 
             'settings
             My.Settings.SubtitlesColor = RTFSubtitleSample.ForeColor
