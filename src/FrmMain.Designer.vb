@@ -144,7 +144,7 @@ Partial Class FrmMain
         Me.PnlSubtitles = New System.Windows.Forms.Panel()
         Me.PnlSubtitlesR = New System.Windows.Forms.Panel()
         Me.TabSubtitles = New System.Windows.Forms.TabControl()
-        Me.PagStubitleAdd = New System.Windows.Forms.TabPage()
+        Me.PagSubtitleAdd = New System.Windows.Forms.TabPage()
         Me.PnlSubtitlesL = New System.Windows.Forms.Panel()
         Me.BtnSubtitlesExport = New System.Windows.Forms.Button()
         Me.BtnSubtitlesImport = New System.Windows.Forms.Button()
@@ -1822,7 +1822,7 @@ Partial Class FrmMain
         '
         'TabSubtitles
         '
-        Me.TabSubtitles.Controls.Add(Me.PagStubitleAdd)
+        Me.TabSubtitles.Controls.Add(Me.PagSubtitleAdd)
         Me.TabSubtitles.ItemSize = New System.Drawing.Size(30, 18)
         Me.TabSubtitles.Location = New System.Drawing.Point(0, 2)
         Me.TabSubtitles.Name = "TabSubtitles"
@@ -1830,15 +1830,15 @@ Partial Class FrmMain
         Me.TabSubtitles.Size = New System.Drawing.Size(878, 148)
         Me.TabSubtitles.TabIndex = 0
         '
-        'PagStubitleAdd
+        'PagSubtitleAdd
         '
-        Me.PagStubitleAdd.Location = New System.Drawing.Point(4, 22)
-        Me.PagStubitleAdd.Name = "PagStubitleAdd"
-        Me.PagStubitleAdd.Padding = New System.Windows.Forms.Padding(3)
-        Me.PagStubitleAdd.Size = New System.Drawing.Size(870, 122)
-        Me.PagStubitleAdd.TabIndex = 1
-        Me.PagStubitleAdd.Text = "+ Add"
-        Me.PagStubitleAdd.UseVisualStyleBackColor = True
+        Me.PagSubtitleAdd.Location = New System.Drawing.Point(4, 22)
+        Me.PagSubtitleAdd.Name = "PagSubtitleAdd"
+        Me.PagSubtitleAdd.Padding = New System.Windows.Forms.Padding(3)
+        Me.PagSubtitleAdd.Size = New System.Drawing.Size(870, 122)
+        Me.PagSubtitleAdd.TabIndex = 1
+        Me.PagSubtitleAdd.Text = "+ Add"
+        Me.PagSubtitleAdd.UseVisualStyleBackColor = True
         '
         'PnlSubtitlesL
         '

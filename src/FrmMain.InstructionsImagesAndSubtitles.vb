@@ -380,8 +380,7 @@ Partial Public Class FrmMain
         ' Stops at TotalTabs - 2 to skip the trailing add tab, and relabels the tabs 1, 2, 3 in
         ' order.
         For iPos = 0 To TotalTabs - 2
-            Dim TabP As TabPage = New TabPage
-            TabP = TabImages.TabPages(iPos)
+            Dim TabP As TabPage = TabImages.TabPages(iPos)
             TabP.Text = (iPos + 1).ToString
         Next
         For iPos = PnlMediaR.Controls.Count - 1 To 0 Step -1
@@ -401,14 +400,14 @@ Partial Public Class FrmMain
                 ' shared by all markers.
                 .Image = PicImg.Image.Clone()
                 Dim g As Graphics = Graphics.FromImage(.Image)  ' Image needs to be an object
-                Dim font__1 As Font = New Font("Segoe UI", 8.0F, FontStyle.Bold)
-                Dim StringSize As PointF = g.MeasureString(.Tag, font__1) ' find size of text string
+                Dim fontTag As Font = New Font("Segoe UI", 8.0F, FontStyle.Bold)
+                Dim StringSize As PointF = g.MeasureString(.Tag, fontTag) ' find size of text string
                 ' Centres the number horizontally on the marker. The -2 offset lifts the text by
                 ' two pixels.
                 Dim brTag As New SolidBrush(cTagsColor)
-                g.DrawString(.Tag, font__1, brTag, (.Width - StringSize.X) / 2, -2)
+                g.DrawString(.Tag, fontTag, brTag, (.Width - StringSize.X) / 2, -2)
                 brTag.Dispose()
-                font__1.Dispose()
+                fontTag.Dispose()
                 g.Dispose()
                 AddHandler .MouseClick, AddressOf ImagesClicked
             End With
@@ -486,12 +485,12 @@ Partial Public Class FrmMain
             .Tag = Tb.Text
         }
         Dim g As Graphics = Graphics.FromImage(PB.Image)  ' Image needs to be an object
-        Dim font__1 As Font = New Font("Segoe UI", 8.0F, FontStyle.Bold)
-        Dim StringSize As PointF = g.MeasureString(Tb.Text, font__1) ' find size of text string
+        Dim fontTag As Font = New Font("Segoe UI", 8.0F, FontStyle.Bold)
+        Dim StringSize As PointF = g.MeasureString(Tb.Text, fontTag) ' find size of text string
         Dim brTag As New SolidBrush(cTagsColor)
-        g.DrawString(Tb.Text, font__1, brTag, (PB.Width - StringSize.X) / 2, -2)
+        g.DrawString(Tb.Text, fontTag, brTag, (PB.Width - StringSize.X) / 2, -2)
         brTag.Dispose()
-        font__1.Dispose()
+        fontTag.Dispose()
         g.Dispose()
         PB.Location = New Point(GetXposFromTime(tsStart) + ciMargin - Me.PnlMediaR.HorizontalScroll.Value - PB.Width / 2, ciImgYPos)
         PB.Cursor = Cursors.Hand
@@ -658,7 +657,7 @@ Partial Public Class FrmMain
         If TabSubtitles.SelectedIndex = TabSubtitles.TabCount Then Exit Sub
 
         TabSubtitles.TabPages.Remove(TabSubtitles.SelectedTab)
-        ShowSelectedTab(TabSubtitles, PagStubitleAdd)
+        ShowSelectedTab(TabSubtitles, PagSubtitleAdd)
         SubtitlesUpdateTabs()
     End Sub
 #End Region

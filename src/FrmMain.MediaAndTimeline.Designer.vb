@@ -30,7 +30,7 @@ Partial Class FrmMain
     Friend WithEvents PagImageAdd As TabPage
     Friend WithEvents BtnPanelSubtitles As System.Windows.Forms.Button
     Friend WithEvents TabSubtitles As System.Windows.Forms.TabControl
-    Friend WithEvents PagStubitleAdd As System.Windows.Forms.TabPage
+    Friend WithEvents PagSubtitleAdd As System.Windows.Forms.TabPage
     Friend WithEvents ChkAutoSubtitle As System.Windows.Forms.CheckBox
     Friend WithEvents BtnSubtitlesExport As System.Windows.Forms.Button
     Friend WithEvents BtnSubtitlesImport As System.Windows.Forms.Button

@@ -474,18 +474,18 @@ Partial Public Class FrmMain
 
             If Not roLesson.exercises Is Nothing Then
                 For i As Integer = 0 To roLesson.exercises.Count - 1
-                    Dim tActivity As New TreeNode With {
+                    Dim tExerciseNode As New TreeNode With {
                         .Tag = (i + 1) * 1000,
                         .Text = roLesson.exercises(i).title,
                         .ImageIndex = 1,
                         .SelectedImageIndex = 1,
                         .ContextMenuStrip = PopExercise
                     }
-                    tActivity.Name = "Exercise" & tActivity.Tag.ToString
+                    tExerciseNode.Name = "Exercise" & tExerciseNode.Tag.ToString
 
-                    TreLesson.Nodes(0).Nodes.Add(tActivity)
+                    TreLesson.Nodes(0).Nodes.Add(tExerciseNode)
 
-                    tnCurrentNode = tActivity
+                    tnCurrentNode = tExerciseNode
 
                     If Not roLesson.exercises(i).sets Is Nothing Then
                         For j As Integer = 0 To roLesson.exercises(i).sets.Count - 1
@@ -496,22 +496,22 @@ Partial Public Class FrmMain
                             roLesson.exercises(i).sets(j).order = j
                             roLesson.exercises(i).sets(j).exercise_id = i
 
-                            Dim tThiscomponent As New TreeNode
+                            Dim tActivityNode As New TreeNode
                             ' Unrecognised set types still get a node, but with no text or image
                             ' set.
                             Select Case roLesson.exercises(i).sets(j).type
                                 Case "description"
-                                    tThiscomponent.Text = Localize("actDescription", "Description")
-                                    tThiscomponent.ImageIndex = 2
-                                    tThiscomponent.SelectedImageIndex = 2
+                                    tActivityNode.Text = Localize("actDescription", "Description")
+                                    tActivityNode.ImageIndex = 2
+                                    tActivityNode.SelectedImageIndex = 2
                                 Case "textarea"
-                                    tThiscomponent.Text = Localize("actTextarea", "Writing Assignment")
-                                    tThiscomponent.ImageIndex = 3
-                                    tThiscomponent.SelectedImageIndex = 3
+                                    tActivityNode.Text = Localize("actTextarea", "Writing Assignment")
+                                    tActivityNode.ImageIndex = 3
+                                    tActivityNode.SelectedImageIndex = 3
                                 Case "gapfill"
-                                    tThiscomponent.Text = Localize("actGapfill", "Gapfill")
-                                    tThiscomponent.ImageIndex = 4
-                                    tThiscomponent.SelectedImageIndex = 4
+                                    tActivityNode.Text = Localize("actGapfill", "Gapfill")
+                                    tActivityNode.ImageIndex = 4
+                                    tActivityNode.SelectedImageIndex = 4
 
                                 Case "questions"
                                     If Not roLesson.exercises(i).sets(j).questions Is Nothing Then
@@ -522,9 +522,9 @@ Partial Public Class FrmMain
                                         Next
                                     End If
 
-                                    tThiscomponent.Text = Localize("actQuestions", "Questions & Answers")
-                                    tThiscomponent.ImageIndex = 5
-                                    tThiscomponent.SelectedImageIndex = 5
+                                    tActivityNode.Text = Localize("actQuestions", "Questions & Answers")
+                                    tActivityNode.ImageIndex = 5
+                                    tActivityNode.SelectedImageIndex = 5
 
                                 Case "matches"
                                     If Not roLesson.exercises(i).sets(j).matches Is Nothing Then
@@ -535,9 +535,9 @@ Partial Public Class FrmMain
                                         Next
                                     End If
 
-                                    tThiscomponent.Text = Localize("actMatches", "Matching Pairs")
-                                    tThiscomponent.ImageIndex = 6
-                                    tThiscomponent.SelectedImageIndex = 6
+                                    tActivityNode.Text = Localize("actMatches", "Matching Pairs")
+                                    tActivityNode.ImageIndex = 6
+                                    tActivityNode.SelectedImageIndex = 6
 
                                 Case "choices"
                                     If Not roLesson.exercises(i).sets(j).choices Is Nothing Then
@@ -549,17 +549,17 @@ Partial Public Class FrmMain
                                     End If
 
 
-                                    tThiscomponent.Text = _resourceManager.GetString("actChoices")
-                                    tThiscomponent.ImageIndex = 7
-                                    tThiscomponent.SelectedImageIndex = 7
+                                    tActivityNode.Text = _resourceManager.GetString("actChoices")
+                                    tActivityNode.ImageIndex = 7
+                                    tActivityNode.SelectedImageIndex = 7
                             End Select
-                            tThiscomponent.Tag = ((i + 1) * 1000) + j + 1
-                            tThiscomponent.Name = "QuestionSet" & tThiscomponent.Tag.ToString
-                            tThiscomponent.ContextMenuStrip = PopActivity
+                            tActivityNode.Tag = ((i + 1) * 1000) + j + 1
+                            tActivityNode.Name = "QuestionSet" & tActivityNode.Tag.ToString
+                            tActivityNode.ContextMenuStrip = PopActivity
                             ' Children are added through SelectedNode, so the exercise node must
                             ' be selected first.
                             TreLesson.SelectedNode = tnCurrentNode
-                            TreLesson.SelectedNode.Nodes.Add(tThiscomponent)
+                            TreLesson.SelectedNode.Nodes.Add(tActivityNode)
                         Next
                     End If
                 Next

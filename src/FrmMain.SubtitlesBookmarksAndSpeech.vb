@@ -290,7 +290,7 @@ Partial Public Class FrmMain
         btn.BringToFront()
         'insert tab and focus
         TabSubtitles.TabPages.Insert(TabSubtitles.TabCount - 1, xSubtitleTab)
-        TabSubtitles.SelectedTab = PagStubitleAdd
+        TabSubtitles.SelectedTab = PagSubtitleAdd
         ' The new page becomes SelectedTab, which the text and time change handlers use to find
         ' its icon and text box.
         TabSubtitles.SelectedTab = xSubtitleTab
@@ -414,8 +414,7 @@ Partial Public Class FrmMain
         'kill all pics on media and recreate pictures based on new tab positions, naming and tags
         Dim iTabs As Integer = TabBookmarks.TabCount
         For iPos As Integer = 0 To iTabs - 2
-            Dim tpR As New TabPage
-            tpR = TabBookmarks.TabPages(iPos)
+            Dim tpR As TabPage = TabBookmarks.TabPages(iPos)
             tpR.Text = (iPos + 1).ToString
         Next
         'kill all pictures
