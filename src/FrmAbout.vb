@@ -116,7 +116,4 @@ Public Class FrmAbout
     End Sub
 #End Region
 
-#Region "Methods - Functions"
-#End Region
-
 End Class

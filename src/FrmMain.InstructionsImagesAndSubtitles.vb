@@ -11,18 +11,6 @@ Imports Study_RENTELIO_Editor.XTabSubtitle
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
-#Region " Constants declaration"
-#End Region
-#Region " Configurable variables "
-#End Region
-#Region " Private variables "
-#End Region
-#Region " Public variables "
-#End Region
-
-#Region " Windows Form Designer generated code "
-#End Region
-
 #Region "RTFInstructions"
     Private Sub BtnRtfCopyCutPaste_Click(sender As Object, e As EventArgs) Handles BtnRtfCopy.Click, BtnRtfCut.Click, BtnRtfPaste.Click
         ' The sender's Tag picks the action: 0 copies, 1 cuts, 2 pastes. Any other value does
@@ -178,7 +166,7 @@ Partial Public Class FrmMain
     End Sub
 #End Region
 
-#Region "Memory manipulation routines"
+#Region "Timeline images and subtitles"
     Private Sub ImagesAddTab(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles TabImages.MouseClick
         Dim ii, iNumTabs As Integer
         Dim tTheTime As TimeSpan

@@ -440,9 +440,9 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' Open the questions and answers in the SCORM ZIP file
+    ''' Open a project file (.smp): its track, pictures, lesson and timeline items
     ''' </summary>
-    ''' <param name="sFile">Full path of the SCORM peer reviewed assessment file</param>
+    ''' <param name="sFile">Full path of the project file</param>
     Private Sub OpenFileSMP(ByVal sFile As String)
         ' Building a ZIP stays disabled in demo mode.
         MnuFileBuildZIP.Enabled = Not (bDemoMode) And (Not roLesson Is Nothing)

@@ -20,9 +20,6 @@ Imports HtmlAgilityPack
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
-    '
-    ' -- Subroutines
-    '
     Private Sub CheckFolders()
         ' Folder names are localized, so a different UI language creates and uses different
         ' subfolders of My Documents.
