@@ -164,14 +164,14 @@ Partial Public Class FrmMain
 
     Private Sub popExDuplicate_Click(sender As Object, e As EventArgs) Handles PopExDuplicate.Click
 
-        Dim newexcercise As exercise
+        Dim newexercise As exercise
         Dim newsets As New List(Of mffset)
 
         ' The copy is appended, so its id and order equal its index at the end of the list.
         Dim newid As Integer = roLesson.exercises.Count
         ' created_at is kept from the source while updated_at takes the current time. The title
         ' gets the localized copy suffix, falling back to "(Copy)".
-        newexcercise = New exercise With {
+        newexercise = New exercise With {
                 .id = newid,
                 .order = newid,
                 .title = roLesson.exercises(iCurrentEx).title & " " & Localize("popExCopy", "(Copy)"),
@@ -272,10 +272,10 @@ Partial Public Class FrmMain
                 End Select
                 newsets.Add(addset)
             Next
-            newexcercise.sets = newsets
+            newexercise.sets = newsets
         End If
 
-        roLesson.exercises.Add(newexcercise)
+        roLesson.exercises.Add(newexercise)
         ' The tree is rebuilt from the lesson content instead of a node being added by hand.
         BuildTreeFromContent()
         ' The root node is selected after the rebuild.

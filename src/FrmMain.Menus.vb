@@ -27,8 +27,7 @@ Partial Public Class FrmMain
     ''' </summary>
     Private Sub MnuFileBuildRENTELIO_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuFileBuildRENTELIO.Click
         Dim fs As StreamWriter
-        Dim We As Exception
-        Dim imagename As String
+        Dim targetname As String
         Dim ianimage As Integer
 
         Try
@@ -83,12 +82,12 @@ Partial Public Class FrmMain
                             Dim tpict As XTabImage = tpi
                             If My.Computer.FileSystem.FileExists(tpict.Fullname) Then
                                 Try
-                                    imagename = Path.Combine(zipped, Path.GetFileName(tpict.Fullname))
+                                    targetname = Path.Combine(zipped, Path.GetFileName(tpict.Fullname))
                                     ' The path is recorded before the copy, so aImage keeps it
                                     ' even when the copy fails. Copy errors are swallowed and the
                                     ' image is simply missing from the package.
                                     aImage(ianimage).filename = tpict.Fullname
-                                    My.Computer.FileSystem.CopyFile(tpict.Fullname, imagename, True)
+                                    My.Computer.FileSystem.CopyFile(tpict.Fullname, targetname, True)
                                 Catch Err As Exception
 
                                 End Try
@@ -100,19 +99,19 @@ Partial Public Class FrmMain
                 'copy instructions into folder
                 If Len(RtfInstructions.Text) > 0 Then
                     Try
-                        imagename = Path.Combine(zipped, "instructions.rtf")
-                        RtfInstructions.SaveFile(imagename, RichTextBoxStreamType.RichText)
+                        targetname = Path.Combine(zipped, "instructions.rtf")
+                        RtfInstructions.SaveFile(targetname, RichTextBoxStreamType.RichText)
                     Catch Err As Exception
                     End Try
                 End If
 
                 'copy document if any into folder
                 If sDocumentFilename <> "" Then
-                    imagename = Path.Combine(zipped, Path.GetFileName(sDocumentFilename))
+                    targetname = Path.Combine(zipped, Path.GetFileName(sDocumentFilename))
                     ' Unlike the images and instructions, a failed copy here is not caught
                     ' locally. The outer handler shows the message and no package is built, and
                     ' the temp folder stays until the next build clears it.
-                    My.Computer.FileSystem.CopyFile(sDocumentFilename, imagename, True)
+                    My.Computer.FileSystem.CopyFile(sDocumentFilename, targetname, True)
                 End If
 
                 If MnuSettingsCompactRENTELIO.CheckState = CheckState.Unchecked Then
@@ -180,8 +179,8 @@ Partial Public Class FrmMain
                 MsgBox("RENTELIO" & Environment.NewLine & Localize("filCompileSuccess", "File successfully generated."), vbInformation + vbOKOnly, csAppName)
             End If
 
-        Catch We
-            MsgBox(We.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -195,8 +194,8 @@ Partial Public Class FrmMain
             End If
             SaveFileZip(BuildExerciseContent)
 
-        Catch We As Exception
-            MsgBox(We.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -239,8 +238,8 @@ Partial Public Class FrmMain
                 BtnRootValid.BackColor = cGrayLight
                 UpdatePanelRoot()
                 MnuContent.Enabled = True
-            Catch We As Exception
-                MsgBox(We.Message)
+            Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End If
 
@@ -323,8 +322,8 @@ Partial Public Class FrmMain
 
             MsgBox(Localize("filSaveSuccess", "File successfully saved."), vbInformation + vbOKOnly, csAppName)
 
-        Catch We As Exception
-            MsgBox(We.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -356,8 +355,8 @@ Partial Public Class FrmMain
                 MsgBox(Localize("filSaveSuccess", "File successfully saved."), vbInformation + vbOKOnly, csAppName)
 
             End If
-        Catch We As Exception
-            MsgBox(We.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub

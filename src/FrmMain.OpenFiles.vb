@@ -146,23 +146,23 @@ Partial Public Class FrmMain
                     mPlayer.Media = mVideo
                     mPlayer.Play()
 
-                    Dim lTemp As Long = 0L
+                    Dim lDuration As Long = 0L
                     ' LibVLC reports no positive duration until the media has been parsed, and
                     ' playing starts the parse. This loop spins until a positive value appears,
                     ' for 5 seconds at most, and the player is stopped right after; a media that
                     ' ends or fails first, or has no duration by then, goes to the message below.
                     Dim dGiveUp As Date = Date.Now.AddSeconds(5)
-                    Do While lTemp <= 0 And Date.Now < dGiveUp
-                        lTemp = mPlayer.Media.Duration
+                    Do While lDuration <= 0 And Date.Now < dGiveUp
+                        lDuration = mPlayer.Media.Duration
                         If mPlayer.State = VLCState.Ended Or mPlayer.State = VLCState.Error Then Throw New InvalidDataException(sMediaFile)
                     Loop
                     mPlayer.Stop()
-                    If lTemp <= 0 Then Throw New InvalidDataException(sMediaFile)
-                    tMediaDuration = TimeSpan.FromMilliseconds(lTemp)
+                    If lDuration <= 0 Then Throw New InvalidDataException(sMediaFile)
+                    tMediaDuration = TimeSpan.FromMilliseconds(lDuration)
                     LblMediaDuration.Text = tMediaDuration.ToString(csTime)
                     ' The duration is rounded to whole seconds here and rebuilt from them below,
                     ' so 83 456 ms becomes 00:01:23 and 83 600 ms becomes 00:01:24.
-                    iMainSecondsToDisplay = lTemp / 1000
+                    iMainSecondsToDisplay = lDuration / 1000
                     iFullSecondsToDisplay = iMainSecondsToDisplay
                 Catch ex As Exception
                     MsgBox(Localize("errDuration", "Impossible to get the media duration..."), MsgBoxStyle.Exclamation, Localize("extNotSupportedTitle", "Error"))

@@ -179,11 +179,11 @@ Partial Public Class FrmMain
             }
             With pic
                 'draw sub number
-                Using gPic = Graphics.FromImage(.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
-                    Dim mPoint1 As PointF = gPic.MeasureString(.Tag, mFont1)
+                Using gPic = Graphics.FromImage(.Image), fontTag As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+                    Dim sizeTag As PointF = gPic.MeasureString(.Tag, fontTag)
                     ' This centres the number at (icon width - text width) / 2, for example (24 - 10)
                     ' / 2 = 7.
-                    gPic.DrawString(.Tag, mFont1, brTag, (.Width - mPoint1.X) / 2, -2)
+                    gPic.DrawString(.Tag, fontTag, brTag, (.Width - sizeTag.X) / 2, -2)
                 End Using
                 AddHandler pic.MouseClick, AddressOf SubtitlesClicked
             End With
@@ -251,9 +251,9 @@ Partial Public Class FrmMain
             .Image = CType(PicSub.Image.Clone, Image),
             .BackColor = Color.Transparent
         }
-        Using gPic = Graphics.FromImage(pic.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
-            Dim mPoint1 As PointF = gPic.MeasureString(xSubtitleTab.Text, mFont1)
-            gPic.DrawString(xSubtitleTab.Text, mFont1, brTag, (pic.Width - mPoint1.X) / 2, -1)
+        Using gPic = Graphics.FromImage(pic.Image), fontTag As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+            Dim sizeTag As PointF = gPic.MeasureString(xSubtitleTab.Text, fontTag)
+            gPic.DrawString(xSubtitleTab.Text, fontTag, brTag, (pic.Width - sizeTag.X) / 2, -1)
         End Using
         pic.Location = New Point(GetXposFromTime(tsStart) + ciMargin - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, ciSubYPos)
         pic.Cursor = Cursors.Hand
@@ -435,9 +435,9 @@ Partial Public Class FrmMain
             }
             With pic
                 'draw bookmark number
-                Using gPic = Graphics.FromImage(.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
-                    Dim mPoint1 As PointF = gPic.MeasureString(.Tag, mFont1)
-                    gPic.DrawString(.Tag, mFont1, brTag, (.Width - mPoint1.X) / 2, 1)
+                Using gPic = Graphics.FromImage(.Image), fontTag As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+                    Dim sizeTag As PointF = gPic.MeasureString(.Tag, fontTag)
+                    gPic.DrawString(.Tag, fontTag, brTag, (.Width - sizeTag.X) / 2, 1)
                 End Using
             End With
             Dim tp As TabPage = TabBookmarks.TabPages(iPos)
@@ -514,10 +514,10 @@ Partial Public Class FrmMain
             .Image = CType(PicBk.Image.Clone, Image),
             .Cursor = Cursors.Hand
         }
-        Using gPic = Graphics.FromImage(pic.Image), mFont1 As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
+        Using gPic = Graphics.FromImage(pic.Image), fontTag As New Font("Segoe UI", 8, FontStyle.Bold), brTag As New SolidBrush(cTagsColor)
             gPic.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
-            Dim mPoint1 As PointF = gPic.MeasureString(xBookmarkTab.Text, mFont1)
-            gPic.DrawString(xBookmarkTab.Text, mFont1, brTag, (pic.Width - mPoint1.X) / 2, 1)
+            Dim sizeTag As PointF = gPic.MeasureString(xBookmarkTab.Text, fontTag)
+            gPic.DrawString(xBookmarkTab.Text, fontTag, brTag, (pic.Width - sizeTag.X) / 2, 1)
         End Using
         pic.Location = New Point(GetXposFromTime(tsPos) + ciMargin - PnlMediaR.HorizontalScroll.Value - pic.Width / 2, ciBmkYPos)
         AddHandler pic.MouseClick, AddressOf BookmarksClicked
